@@ -1,0 +1,1 @@
+Public Delegate Sub SessionValueChangedEventHandler(sender As Object, e As SessionValueChangedEventArgs)

@@ -1,0 +1,3 @@
+Namespace UIIronTextBox.IPEWrapper
+    Public Delegate Sub Response(text As String)
+End Namespace

@@ -1,0 +1,53 @@
+Partial Class FBugView
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents dgfbFilter As TORTERIO.DataGridFilterBox
+    Friend WithEvents cmsList As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiRemove As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dgvBugNet As System.Windows.Forms.DataGridView
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents tcProperties As System.Windows.Forms.TabControl
+    Friend WithEvents tpComments As System.Windows.Forms.TabPage
+    Friend WithEvents tpAttachments As System.Windows.Forms.TabPage
+    Friend WithEvents tsmiSolved As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiClosed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiToMileStone As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tbDescription As System.Windows.Forms.TabPage
+    Friend WithEvents wbDescription As System.Windows.Forms.WebBrowser
+    Friend WithEvents bRefresh As System.Windows.Forms.Button
+    Friend WithEvents dgvComments As System.Windows.Forms.DataGridView
+    Friend WithEvents dgvAttachment As System.Windows.Forms.DataGridView
+    Friend WithEvents bNewIssue As System.Windows.Forms.Button
+    Friend WithEvents cbcbMileStones As TORTERIO.CheckBoxComboBox.CheckBoxComboBox
+    Friend WithEvents cbcbType As TORTERIO.CheckBoxComboBox.CheckBoxComboBox
+    Friend WithEvents cbcbProject As TORTERIO.CheckBoxComboBox.CheckBoxComboBox
+    Friend WithEvents ttToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents cbcbCategory As TORTERIO.CheckBoxComboBox.CheckBoxComboBox
+    Friend WithEvents cbcbStatus As TORTERIO.CheckBoxComboBox.CheckBoxComboBox
+    Friend WithEvents cbcbPriority As TORTERIO.CheckBoxComboBox.CheckBoxComboBox
+    Friend WithEvents cbcbAssigned As TORTERIO.CheckBoxComboBox.CheckBoxComboBox
+    Friend WithEvents tsmiAssigneUser As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAddComment As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents bConfig As System.Windows.Forms.Button
+    Friend WithEvents tpMails As System.Windows.Forms.TabPage
+    Friend WithEvents dgvMails As System.Windows.Forms.DataGridView
+    Friend WithEvents tsComments As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsbAddCommentar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents colComDate As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colComFullUserName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colComCommand As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colComUser As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewImageColumn1 As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents DataGridViewImageColumn2 As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents tExcelExport As System.Windows.Forms.Button
+    Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn7 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn8 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn9 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn10 As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class
