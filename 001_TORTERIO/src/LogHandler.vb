@@ -24,6 +24,16 @@ Public Class LogHandler
     Public Shared Event Log(loglevel As LogLevel, action As LogAction, src As Type, msg As String,
                             title As String, ex As Exception)
 
+    ''' <summary>
+    ''' log4net writes nothing until its repository is configured: unless the host has done so,
+    ''' the log goes to the console.
+    ''' </summary>
+    Shared Sub New()
+        If Not LogManager.GetRepository().Configured Then
+            log4net.Config.BasicConfigurator.Configure(New ConsoleAppender With {.Layout = New PatternLayout("%date %-5level %logger - %message%newline")})
+        End If
+    End Sub
+
     Public Shared Sub ShowError(src As Type, Msg As String, ex As Exception)
 
         ShowError(src, Msg, "Fehler...", ex)

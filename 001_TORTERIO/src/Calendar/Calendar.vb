@@ -621,10 +621,10 @@ Namespace Calendar
 
 #Region "INotify Impl"
 
-        Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+        Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
         Public Sub OnPropertyChanged(Name As String)
             Try
-                RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs(Name))
+                RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs(Name))
             Catch ex As Exception
             End Try
         End Sub

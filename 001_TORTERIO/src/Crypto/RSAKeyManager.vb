@@ -64,7 +64,7 @@ Friend Class RSAKeyManager
             End Try
         End If
         ' Falsches Keyformat?
-        If Not keystring.Contains("<RSAKeyValue>") Then
+        If keystring Is Nothing OrElse Not keystring.Contains("<RSAKeyValue>") Then
             Return Nothing
         End If
 

@@ -290,7 +290,7 @@ Public Class SearchParameter
 #End Region
 
 #Region "Events"
-    Public Event PropertyChanged As PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
+    Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements INotifyPropertyChanged.PropertyChanged
 #End Region
 End Class
 End Namespace

@@ -76,19 +76,18 @@ Public Class SimpleSerialization
         ' is built once per type.
         Dim ohc As ReflectionPropertyCache = New ReflectionPropertyCache
         Dim oi As ObjectInfo = ohc.GetCachedObjectInfo(target, type, Me, Me)
-        ' Properties are keyed by their index as a string, "0", "1" and so on, so they are visited
-        ' in that order.
+        ' Properties are keyed by their names; they are visited in the order they were added.
         For i As Integer = 0 To oi.propertyInfoDic.Count - 1
-            If oi.propertyInfoDic.Item(CStr(i)).isList Then
+            If oi.propertyInfoDic.Values.ElementAt(i).isList Then
 
 
                 ' A list property's type needs a parameterless constructor and at least one
                 ' generic argument. Each child of the matching element is rebuilt as that argument
                 ' type.
-                Dim tempList As Object = Activator.CreateInstance(oi.propertyInfoDic.Item(CStr(i)).info.PropertyType)
-                Dim templistGenericType As Type = oi.propertyInfoDic.Item(CStr(i)).info.PropertyType.GetGenericArguments.Item(0)
+                Dim tempList As Object = Activator.CreateInstance(oi.propertyInfoDic.Values.ElementAt(i).info.PropertyType)
+                Dim templistGenericType As Type = oi.propertyInfoDic.Values.ElementAt(i).info.PropertyType.GetGenericArguments(0)
                 For j As Integer = 0 To element.ChildElements.Count - 1
-                    If oi.propertyInfoDic.Item(CStr(i)).info.Name = element.ChildElements.Item(j).Name Then
+                    If oi.propertyInfoDic.Values.ElementAt(i).info.Name = element.ChildElements.Item(j).Name Then
                         'itemList is the list of a specified element found in the value elements
                         Dim itemList As IList = Nothing
                         For k As Integer = 0 To element.ChildElements.Item(j).ChildElements.Count - 1
@@ -99,7 +98,7 @@ Public Class SimpleSerialization
                         ' Stays Nothing when the list element has no children, so an empty list
                         ' element leaves the property unset.
                         If itemList IsNot Nothing Then
-                            oi.propertyInfoDic.Item(CStr(i)).setter.SetValue(oi.propertyInfoDic.Item(CStr(i)), target, itemList)
+                            oi.propertyInfoDic.Values.ElementAt(i).setter.SetValue(oi.propertyInfoDic.Values.ElementAt(i), target, itemList)
                         End If
 
                     End If
@@ -107,16 +106,16 @@ Public Class SimpleSerialization
             Else
                 ' Basic types and nullable properties are read from this element's attributes,
                 ' matched by property name.
-                If GetAttributeTypes.Contains(oi.propertyInfoDic.Item(CStr(i)).info.PropertyType) OrElse oi.propertyInfoDic.Item(CStr(i)).getter.IsNullable Then
-                    SetProperty(target, oi.propertyInfoDic.Item(CStr(i)), element.Attributes)
+                If GetAttributeTypes.Contains(oi.propertyInfoDic.Values.ElementAt(i).info.PropertyType) OrElse oi.propertyInfoDic.Values.ElementAt(i).getter.IsNullable Then
+                    SetProperty(target, oi.propertyInfoDic.Values.ElementAt(i), element.Attributes)
                 Else
                     For j As Integer = 0 To element.ChildElements.Count - 1
                         ' Complex properties are matched by the element name of the property's
                         ' type, not the property name. Every match is assigned in turn, so the
                         ' last one wins.
-                        If element.ChildElements.Item(j).Name = oi.propertyInfoDic.Item(CStr(i)).info.PropertyType.Name Then
-                            Dim tempItem As Object = Deserialize(serializationStream, element.ChildElements.Item(j), oi.propertyInfoDic.Item(CStr(i)).info.PropertyType)
-                            oi.propertyInfoDic.Item(CStr(i)).setter.SetValue(oi.propertyInfoDic.Item(CStr(i)), target, tempItem)
+                        If element.ChildElements.Item(j).Name = oi.propertyInfoDic.Values.ElementAt(i).info.PropertyType.Name Then
+                            Dim tempItem As Object = Deserialize(serializationStream, element.ChildElements.Item(j), oi.propertyInfoDic.Values.ElementAt(i).info.PropertyType)
+                            oi.propertyInfoDic.Values.ElementAt(i).setter.SetValue(oi.propertyInfoDic.Values.ElementAt(i), target, tempItem)
                         End If
                     Next
                 End If
@@ -165,7 +164,7 @@ Public Class SimpleSerialization
     Protected Overridable Sub WriteObjectPropertiesToBuilder(ByVal stringStream As StringBuilder, ByVal source As Object, ByVal objectInfo As ObjectInfo)
         Dim count As Integer = objectInfo.propertyInfoDic.Count
         For i As Integer = 0 To count - 1
-            objectInfo.propertyInfoDic(CStr(i)).Write(stringStream, source, Me)
+            objectInfo.propertyInfoDic.Values.ElementAt(i).Write(stringStream, source, Me)
         Next
     End Sub
 

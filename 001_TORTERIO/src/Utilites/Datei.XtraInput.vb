@@ -60,6 +60,9 @@ Public Class M_Utilities
                         MyVal = Val(ValStr.Substring(Res, g))
                         Exit For
                     End If
+                    ' The next number is searched after this one.
+                    Start = Res + g + 1
+                    Res = 9999999
                 End If
             End If
         Next
@@ -392,8 +395,8 @@ Public Class FileUtility
             End If
         Next
         ' Releasing the COM objects explicitly frees them without waiting for garbage collection.
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(oFolder)
-        System.Runtime.InteropServices.Marshal.ReleaseComObject(shell)
+        If System.Runtime.InteropServices.Marshal.IsComObject(oFolder) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(oFolder)
+        If System.Runtime.InteropServices.Marshal.IsComObject(shell) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(shell)
 
         oFolder = Nothing
         shell = Nothing

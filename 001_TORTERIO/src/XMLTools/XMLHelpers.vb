@@ -142,6 +142,8 @@ Public Class XmlHelpers
                 End If
 
                 currentElement.IsInitialized = True
+                ' An empty element such as <a /> has no end tag: it closes here.
+                If reader.IsEmptyElement AndAlso currentElement.Parent IsNot Nothing Then currentElement = currentElement.Parent
 
             ElseIf reader.NodeType = XmlNodeType.EndElement Then
 

@@ -86,6 +86,7 @@ Public Class SMTPClient
     Public Sub New(RemoteServer As String, UserName As String, Password As String, Optional RemoteServerPort As Short = 25)
         Try
             m_Remote = New IPEndPoint(Dns.GetHostEntry(RemoteServer).AddressList(0), RemoteServerPort)
+            m_Port = RemoteServerPort
         Catch ex As Exception
             Throw New Exception("Invalid server address" & vbNewLine & ex.Message)
         End Try

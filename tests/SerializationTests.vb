@@ -1,0 +1,42 @@
+Imports TORTERIO
+
+Public Class SerializationTests
+    Public Class Address
+        Public Property City As String
+        Public Property Zip As Integer
+    End Class
+
+    Public Class Person
+        Public Property Name As String
+        Public Property Age As Integer
+        Public Property Born As Date
+        Public Property Home As Address
+        Public Property Friends As List(Of Address)
+    End Class
+
+    Private Shared Function Sample() As Person
+        Return New Person With {.Name = "Anna", .Age = 42, .Born = New Date(1984, 5, 17),
+            .Home = New Address With {.City = "Bonn", .Zip = 53111},
+            .Friends = New List(Of Address) From {New Address With {.City = "Koeln", .Zip = 50667}, New Address With {.City = "Ulm", .Zip = 89073}}}
+    End Function
+
+    <Fact>
+    Public Sub SerializedObjectReadsBackEqual()
+        Dim xml = SerializerFacade.SerializeBasic(Sample()).ToString()
+        Dim back = SerializerFacade.Deserialize(Of Person)(xml)
+        Assert.Equal("Anna", back.Name)
+        Assert.Equal(42, back.Age)
+        Assert.Equal(New Date(1984, 5, 17), back.Born)
+        Assert.Equal("Bonn", back.Home.City)
+        Assert.Equal(53111, back.Home.Zip)
+        Assert.Equal({"Koeln", "Ulm"}, back.Friends.Select(Function(a) a.City).ToArray())
+        Assert.Equal(89073, back.Friends(1).Zip)
+    End Sub
+
+    <Fact>
+    Public Sub SerializeWithAttributeInformationWritesAttributeNames()
+        Dim xml = SerializerFacade.SerializeWithAttributeInformation(Sample()).ToString()
+        Assert.Contains("Name=""Anna""", xml)
+        Assert.Contains("Age=""42""", xml)
+    End Sub
+End Class
