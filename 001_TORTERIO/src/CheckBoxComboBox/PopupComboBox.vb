@@ -56,6 +56,20 @@ Partial Public Class PopupComboBox
     End Sub
 
     ''' <summary>
+    ''' Where the notification above never arrives (Mono), the base list opens instead: it is
+    ''' closed again and the popup shown.
+    ''' </summary>
+    Protected Overrides Sub OnDropDown(e As EventArgs)
+        MyBase.OnDropDown(e)
+        If dropDown Is Nothing Then Return
+        Me.BeginInvoke(New MethodInvoker(
+            Sub()
+                DroppedDown = False
+                If DateTime.Now.Subtract(dropDown.LastClosedTimeStamp).TotalMilliseconds > 500 Then ShowDropDown()
+            End Sub))
+    End Sub
+
+    ''' <summary>
     ''' Hidden from the designer and from serialization, so stored designer values do not replace
     ''' the 1-pixel sizes set in the constructor.
     ''' </summary>
