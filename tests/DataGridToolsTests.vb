@@ -1,0 +1,66 @@
+Imports TORTERIO
+
+Public Class DataGridToolsTests
+    Private Shared Function Waren() As DataTable
+        Dim table As New DataTable("Waren")
+        table.Columns.Add("Name", GetType(String))
+        table.Columns.Add("Preis", GetType(Double))
+        table.Rows.Add("Apfel", 1.5)
+        table.Rows.Add("Birne", 2.5)
+        table.Rows.Add("Apfelsaft", 3.0)
+        Return table
+    End Function
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+        Dim until = DateTime.Now.AddSeconds(5)
+        While Not condition() AndAlso DateTime.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub TypedTextFiltersRowsAfterDelay()
+        Using form As New Form
+            Dim grid As New DataGridView With {.Dock = DockStyle.Fill}
+            Dim box As New DataGridFilterBox With {.Dock = DockStyle.Top, .FilterDelay = 50}
+            form.Controls.Add(grid)
+            form.Controls.Add(box)
+            form.Show()
+            Dim completed = 0
+            AddHandler box.FilterCompleted, Sub(s, e) completed += 1
+            box.Datagrid = grid
+            grid.DataSource = Waren()
+            Dim view = CType(grid.DataSource, DataTable).DefaultView
+            Dim textBox = box.Controls.OfType(Of TextBox)().Single()
+            Dim before = completed
+            textBox.Text = "apfel"
+            WaitFor(Function() completed > before)
+            Assert.Equal(2, view.Count)
+            Assert.Equal(2, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+
+            before = completed
+            box.SetFiltertext = "2,5"
+            WaitFor(Function() completed > before)
+            Assert.Equal(1, view.Count)
+            Assert.Equal("Birne", view(0)("Name"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AdvancedGridFilterAndSortJoinTheTypedFilter()
+        Using form As New Form
+            Dim grid As New ADGV.AdvancedDataGridView
+            Dim box As New DataGridFilterBox With {.FilterDelay = 50}
+            form.Controls.Add(grid)
+            form.Controls.Add(box)
+            form.Show()
+            box.Datagrid = grid
+            grid.DataSource = Waren()
+            Dim view = CType(grid.DataSource, DataTable).DefaultView
+            grid.FilterString = "Preis > 2"
+            grid.SortString = "Preis DESC"
+            Assert.Equal({"Apfelsaft", "Birne"}, view.Cast(Of DataRowView).Select(Function(r) CStr(r("Name"))).ToArray())
+        End Using
+    End Sub
+End Class
