@@ -1,0 +1,84 @@
+Imports System.IO
+Imports TORTERIO
+
+Public Class FileCopyTests
+    Private Shared Function NewTempFolder() As String
+        Dim dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(dir)
+        Return dir
+    End Function
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean))
+        Dim until = DateTime.Now.AddSeconds(10)
+        While Not condition() AndAlso DateTime.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub TooLongTargetIsRenamedThroughEditPathThenCopied()
+        Dim source = NewTempFolder(), target = Path.Combine(NewTempFolder(), "ziel")
+        Directory.CreateDirectory(Path.Combine(source, "ein_sehr_langer_ordnername"))
+        File.WriteAllText(Path.Combine(source, "ein_sehr_langer_ordnername", "a.txt"), "Inhalt A")
+        File.WriteAllText(Path.Combine(source, "b.txt"), "Inhalt B")
+
+        Dim copy As New ExtendedFileCopy With {.PathLength = Path.Combine(target, "ein_sehr_langer_ordnername", "a.txt").Length}
+        Assert.False(copy.CheckFolderStructure(source, target))
+        Dim tooLong = CStr(copy.ConflictedElements.Rows(0)("destination"))
+        Assert.EndsWith("a.txt", tooLong)
+
+        Using editor As New FEditPath(tooLong)
+            editor.Show()
+            editor.Controls.OfType(Of TextBox)().Single().Text = tooLong.Replace("ein_sehr_langer_ordnername", "kurz")
+            editor.AcceptButton.PerformClick()
+            Assert.Equal(DialogResult.OK, editor.DialogResult)
+            Assert.Equal(Path.Combine(target, "kurz"), editor.EditedPaths.Single().Value)
+            For Each edited In editor.EditedPaths
+                copy.RenamePath(edited.Key, edited.Value)
+            Next
+        End Using
+        Assert.True(copy.CheckPathlength())
+
+        Dim copied As New List(Of StrukturElement)
+        Dim finished As Boolean? = Nothing
+        AddHandler copy.FileCopied, Sub(element) copied.Add(element)
+        AddHandler copy.CopyFinished, Sub(cancelled) finished = cancelled
+        copy.CopyStructur()
+        WaitFor(Function() finished.HasValue)
+        Assert.False(finished.Value)
+        Assert.Equal(4, copied.Count)
+        Assert.Equal("Inhalt A", File.ReadAllText(Path.Combine(target, "kurz", "a.txt")))
+        Assert.Equal("Inhalt B", File.ReadAllText(Path.Combine(target, "b.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub EditPathRefusesAChangedNumberOfLevels()
+        Using editor As New FEditPath(Path.Combine("ziel", "a", "b.txt"))
+            editor.Show()
+            editor.Controls.OfType(Of TextBox)().Single().Text = Path.Combine("ziel", "b.txt")
+            AddHandler Application.Idle, AddressOf CloseMessageBoxes
+            Try
+                editor.AcceptButton.PerformClick()
+            Finally
+                RemoveHandler Application.Idle, AddressOf CloseMessageBoxes
+            End Try
+            Assert.Null(editor.EditedPaths)
+        End Using
+    End Sub
+
+    Private Shared Sub CloseMessageBoxes(sender As Object, e As EventArgs)
+        For Each form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+            form.Close()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub CreateShortcutWritesTheShortcutFile()
+        Dim folder = NewTempFolder()
+        Assert.True(ExtendedFileCopy.CreateShortcut("/usr/bin/mono", folder, "Verknüpfung", folder))
+        Dim lines = File.ReadAllLines(Path.Combine(folder, "Verknüpfung.lnk"))
+        Assert.Contains("TargetPath=/usr/bin/mono", lines)
+        Assert.Contains("IconLocation=/usr/bin/mono,0", lines)
+    End Sub
+End Class
