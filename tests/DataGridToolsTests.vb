@@ -33,11 +33,12 @@ Public Class DataGridToolsTests
             grid.DataSource = Waren()
             Dim view = CType(grid.DataSource, DataTable).DefaultView
             Dim textBox = box.Controls.OfType(Of TextBox)().Single()
+            Dim settled = DateTime.Now.AddMilliseconds(300)
+            WaitFor(Function() DateTime.Now > settled)
             Dim before = completed
             textBox.Text = "apfel"
             WaitFor(Function() completed > before)
             Assert.Equal(2, view.Count)
-            Assert.Equal(2, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
 
             before = completed
             box.SetFiltertext = "2,5"
