@@ -1,0 +1,36 @@
+Imports System.Drawing.Printing
+Imports TORTERIO
+
+''' <summary>Needs the PDF printer that .ci/run sets up with CUPS.</summary>
+Public Class PrinterSettingsTests
+    Private Shared Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return parent.Controls.Find(name, True).OfType(Of T).Single()
+    End Function
+
+    <Fact>
+    Public Sub PanelShowsAndChangesTheInstalledPrinter()
+        Dim settings As New PrinterSettings With {.PrinterName = "PDF"}
+        Assert.True(settings.IsValid)
+        Using form As New Form
+            Dim panel As New ucPrinterSettings
+            form.Controls.Add(panel)
+            form.Show()
+            panel.PrinterSettings = settings
+            Dim changes = 0
+            AddHandler panel.PrinterSettingsChanged, Sub(s, e) changes += 1
+
+            Assert.Equal("PDF", Find(Of ComboBox)(panel, "cmbPrinter").SelectedItem)
+            Dim paper = Find(Of ComboBox)(panel, "cmbPaper")
+            ' Mono lists most CUPS paper sizes with Kind Custom: they are told apart by name here.
+            Assert.Contains(paper.Items.Cast(Of PaperSize), Function(p) p.PaperName = "A4")
+
+            Find(Of ComboBox)(panel, "cmbOrientation").SelectedItem = "Querformat"
+            Assert.True(settings.DefaultPageSettings.Landscape)
+            paper.SelectedItem = paper.Items.Cast(Of PaperSize).First(Function(p) p.PaperName = "A5")
+            Assert.Equal("A5", settings.DefaultPageSettings.PaperSize.PaperName)
+            Find(Of NumericUpDown)(panel, "numLeft").Value = 20
+            Assert.Equal(79, settings.DefaultPageSettings.Margins.Left)
+            Assert.True(changes >= 3)
+        End Using
+    End Sub
+End Class
