@@ -74,6 +74,35 @@ Public Class FileCopyTests
     End Sub
 
     <Fact>
+    Public Sub PanelSavesTheJobAndLoadsItBack()
+        Dim source = NewTempFolder(), file = Path.Combine(NewTempFolder(), "auftrag.xml")
+        Dim save = GetType(ucExtendedFileCopy).GetMethod("SaveElements", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim load = GetType(ucExtendedFileCopy).GetMethod("LoadElements", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        AddHandler Application.Idle, AddressOf CloseMessageBoxes
+        Try
+            Using form As New FExtendedFileCopy
+                form.Show()
+                Dim panel = form.Controls.OfType(Of ucExtendedFileCopy)().Single()
+                panel.Controls.Find("tbQuellOrdner", True).Single().Text = source
+                panel.Controls.Find("tbZielOrdner", True).Single().Text = "/tmp/ziel"
+                CType(panel.Controls.Find("nudLength", True).Single(), NumericUpDown).Value = 120
+                CType(panel.Controls.Find("bCheckFolder", True).Single(), Button).PerformClick()
+                save.Invoke(panel, {file})
+            End Using
+            Using form As New FExtendedFileCopy
+                form.Show()
+                Dim panel = form.Controls.OfType(Of ucExtendedFileCopy)().Single()
+                load.Invoke(panel, {file})
+                Assert.Equal(source, panel.Controls.Find("tbQuellOrdner", True).Single().Text)
+                Assert.Equal("/tmp/ziel", panel.Controls.Find("tbZielOrdner", True).Single().Text)
+                Assert.Equal(120D, CType(panel.Controls.Find("nudLength", True).Single(), NumericUpDown).Value)
+            End Using
+        Finally
+            RemoveHandler Application.Idle, AddressOf CloseMessageBoxes
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CreateShortcutWritesTheShortcutFile()
         Dim folder = NewTempFolder()
         Assert.True(ExtendedFileCopy.CreateShortcut("/usr/bin/mono", folder, "Verknüpfung", folder))
