@@ -73,6 +73,11 @@ Public Class FileCopyTests
         Next
     End Sub
 
+    ''' <summary>A control of the panel's designer, by its field name.</summary>
+    Private Shared Function Part(panel As ucExtendedFileCopy, name As String) As Control
+        Return CType(GetType(ucExtendedFileCopy).GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(panel), Control)
+    End Function
+
     <Fact>
     Public Sub PanelSavesTheJobAndLoadsItBack()
         Dim source = NewTempFolder(), file = Path.Combine(NewTempFolder(), "auftrag.xml")
@@ -83,19 +88,19 @@ Public Class FileCopyTests
             Using form As New FExtendedFileCopy
                 form.Show()
                 Dim panel = form.Controls.OfType(Of ucExtendedFileCopy)().Single()
-                panel.Controls.Find("tbQuellOrdner", True).Single().Text = source
-                panel.Controls.Find("tbZielOrdner", True).Single().Text = "/tmp/ziel"
-                CType(panel.Controls.Find("nudLength", True).Single(), NumericUpDown).Value = 120
-                CType(panel.Controls.Find("bCheckFolder", True).Single(), Button).PerformClick()
+                Part(panel, "tbQuellOrdner").Text = source
+                Part(panel, "tbZielOrdner").Text = "/tmp/ziel"
+                CType(Part(panel, "nudLength"), NumericUpDown).Value = 120
+                CType(Part(panel, "bCheckFolder"), Button).PerformClick()
                 save.Invoke(panel, {file})
             End Using
             Using form As New FExtendedFileCopy
                 form.Show()
                 Dim panel = form.Controls.OfType(Of ucExtendedFileCopy)().Single()
                 load.Invoke(panel, {file})
-                Assert.Equal(source, panel.Controls.Find("tbQuellOrdner", True).Single().Text)
-                Assert.Equal("/tmp/ziel", panel.Controls.Find("tbZielOrdner", True).Single().Text)
-                Assert.Equal(120D, CType(panel.Controls.Find("nudLength", True).Single(), NumericUpDown).Value)
+                Assert.Equal(source, Part(panel, "tbQuellOrdner").Text)
+                Assert.Equal("/tmp/ziel", Part(panel, "tbZielOrdner").Text)
+                Assert.Equal(120D, CType(Part(panel, "nudLength"), NumericUpDown).Value)
             End Using
         Finally
             RemoveHandler Application.Idle, AddressOf CloseMessageBoxes
