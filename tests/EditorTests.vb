@@ -23,4 +23,13 @@ Public Class EditorTests
             Assert.Equal("", editor.SelectedItems)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PersonalDataTravelsInADragAndDropDataObject()
+        Dim data As New DataObject(New PersonalDatenDragDrop({"Anna", "Bonn"}, ";"))
+        Dim payload = DirectCast(data.GetData(GetType(PersonalDatenDragDrop)), PersonalDatenDragDrop)
+        Assert.Equal({"Anna", "Bonn"}, payload.Text)
+        Assert.Equal(";", payload.Delimiter)
+        Assert.Equal({"einzeln"}, New PersonalDatenDragDrop("einzeln", ",").Text)
+    End Sub
 End Class
