@@ -115,4 +115,25 @@ Public Class FileCopyTests
         Assert.Contains("TargetPath=/usr/bin/mono", lines)
         Assert.Contains("IconLocation=/usr/bin/mono,0", lines)
     End Sub
+
+    <Fact>
+    Public Sub CancelStopsTheCopyAndReportsItCancelled()
+        Dim source = NewTempFolder(), target = Path.Combine(NewTempFolder(), "ziel")
+        For i = 1 To 50
+            File.WriteAllText(Path.Combine(source, "f" & i & ".txt"), "Inhalt " & i)
+        Next
+        Dim copy As New ExtendedFileCopy
+        Assert.True(copy.CheckFolderStructure(source, target))
+        Dim copied As Integer = 0
+        Dim finished As Boolean? = Nothing
+        AddHandler copy.FileCopied, Sub(element)
+                                        copied += 1
+                                        If copied = 1 Then copy.CancelCopy()
+                                    End Sub
+        AddHandler copy.CopyFinished, Sub(cancelled) finished = cancelled
+        copy.CopyStructur()
+        WaitFor(Function() finished.HasValue)
+        Assert.True(finished.Value)
+        Assert.True(Directory.GetFiles(target).Length < 50)
+    End Sub
 End Class

@@ -282,6 +282,7 @@ Public Class ExtendedFileCopy
             MsgBox("Fehler beim Kopieren der Daten!" & vbNewLine & ex.ToString, MsgBoxStyle.Exclamation)
             m_bwCopy.CancelAsync()
         End Try
+        e.Cancel = m_bwCopy.CancellationPending
     End Sub
 
     Public Sub CancelCopy()
