@@ -662,7 +662,7 @@ Public Class DbLayer
         Try
             ReConnectServiece()
 
-
+            m_BugNetService.InsertNewIssue(title, status, assignedTo, description, projectId, creator, My.Settings.UserName, My.Settings.Password, attachmentXML, attachmentJPG, 0)
         Catch ex As Exception
             MsgBox("Fehler beim Hinzufügen eines neuen Bugs!" + vbNewLine + ex.ToString, vbOKOnly)
         End Try

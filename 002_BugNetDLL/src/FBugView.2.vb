@@ -167,15 +167,12 @@ Partial Public Class FBugView
         End Set
     End Property
 
-    ''' <summary>
-    ''' Backed by _ListId, not m_ListId.
-    ''' </summary>
     Public Property ListId() As Integer
         Get
-            Return _ListId
+            Return m_ListId
         End Get
         Set(value As Integer)
-            _ListId = value
+            m_ListId = value
         End Set
     End Property
 

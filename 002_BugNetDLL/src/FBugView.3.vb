@@ -336,6 +336,7 @@ Partial Public Class FBugView
         m_AllowChanges = False
 
         m_ListId = listId
+        IsUserdefineList = True
 
         cmbLists.Visible = True
 

@@ -374,7 +374,7 @@ Partial Public Class FBugView
             m_GUIContext.Post(New SendOrPostCallback(Sub(tFilter)
 
                                                          Select Case m_ListSelect.Key
-                                                             Case Groups.Overview, Groups.MySaves, Groups.Saller, Groups.Developer
+                                                             Case Groups.Overview, Groups.MySaves, Groups.Saller, Groups.Developer, Groups.Status, Groups.Priority, Groups.Type, Groups.Assignee
                                                                  DataGridViewServiceProvider.Fill(dgvBugNet, DbLayer.SelectIssues(CStr(tFilter)))
                                                              Case Groups.Lists
                                                                  ' The list selection value is split on "%". At least
