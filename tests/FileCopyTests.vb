@@ -2,6 +2,12 @@ Imports System.IO
 Imports TORTERIO
 
 Public Class FileCopyTests
+    Public Sub New()
+        ' Without a context the copy reports progress and its end from the thread pool, whichever
+        ' window an earlier test left behind on this thread.
+        Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+    End Sub
+
     Private Shared Function NewTempFolder() As String
         Dim dir = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N").Substring(0, 8))
         Directory.CreateDirectory(dir)

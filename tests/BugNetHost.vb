@@ -1,0 +1,66 @@
+Imports System.Configuration
+
+''' <summary>
+''' Starts the BugNet service replacement once, on the port of this test assembly's config, and
+''' reaches BugNetDLL's settings and message boxes for the tests.
+''' </summary>
+Public Module BugNetHost
+    Private m_Server As BugNetService.Program
+    Public ReadOnly Messages As New List(Of String)
+
+    Public Sub EnsureService()
+        If m_Server IsNot Nothing Then Return
+        ' The user the tests work as (user-scoped settings are not read from the test's config).
+        Settings("UserName") = "anna"
+        Settings("Password") = "anna123"
+        Dim port = New Uri(CStr(Settings("BugNetDLL_BugNetWebService_BugNetService"))).Port
+        m_Server = New BugNetService.Program(port, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BugNetData.xml"))
+        Dim thread As New Threading.Thread(AddressOf m_Server.Run) With {.IsBackground = True}
+        thread.Start()
+    End Sub
+
+    ''' <summary>BugNetDLL's My.Settings.</summary>
+    Public Function Settings() As ApplicationSettingsBase
+        Dim type = GetType(BugNetDLL.DbLayer).Assembly.GetType("BugNetDLL.My.MySettings")
+        Return CType(type.GetProperty("Default").GetValue(Nothing), ApplicationSettingsBase)
+    End Function
+
+    ''' <summary>Records the text of each message box that opens while a message loop runs, and closes it.</summary>
+    Public Sub CloseMessageBoxes(sender As Object, e As EventArgs)
+        For Each form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+            Messages.Add(CStr(form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form)))
+            form.Close()
+        Next
+    End Sub
+
+    ''' <summary>A designer control of a form, by its field name.</summary>
+    Public Function Part(Of T)(form As Object, name As String) As T
+        Return CType(form.GetType().GetProperty(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance).GetValue(form), T)
+    End Function
+End Module
+
+''' <summary>
+''' Base of the BugNet tests: the service runs, and message boxes are recorded and closed; a test
+''' fails when one showed that the test did not take (and clear) from Messages.
+''' </summary>
+Public MustInherit Class BugNetTestBase
+    Implements IDisposable
+
+    ' A timer, not Application.Idle: the modal loop of a message box runs its ticks even while
+    ' other windows keep the message queue busy.
+    Private ReadOnly m_Closer As New Timer With {.Interval = 100}
+
+    Protected Sub New()
+        EnsureService()
+        Messages.Clear()
+        AddHandler m_Closer.Tick, AddressOf CloseMessageBoxes
+        m_Closer.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_Closer.Dispose()
+        Dim shown = String.Join(" | ", Messages)
+        Messages.Clear()
+        Assert.True(shown = "", "Meldung: " & shown)
+    End Sub
+End Class
