@@ -1,7 +1,7 @@
 Imports System.Configuration
 
 ''' <summary>
-''' Starts the BugNet service replacement once, on the port of this test assembly's config, and
+''' Starts the BugNet service replacement once, on a free port, and
 ''' reaches BugNetDLL's settings and message boxes for the tests.
 ''' </summary>
 Public Module BugNetHost
@@ -10,10 +10,15 @@ Public Module BugNetHost
 
     Public Sub EnsureService()
         If m_Server IsNot Nothing Then Return
-        ' The user the tests work as (user-scoped settings are not read from the test's config).
+        ' A free port; BugNetDLL's service URL and the user the tests work as are set in its
+        ' settings (Mono reads no settings from a test assembly's config).
+        Dim probe As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port = CType(probe.LocalEndpoint, System.Net.IPEndPoint).Port
+        probe.Stop()
+        Settings("BugNetDLL_BugNetWebService_BugNetService") = "http://localhost:" & port & "/BugNetService.asmx"
         Settings("UserName") = "anna"
         Settings("Password") = "anna123"
-        Dim port = New Uri(CStr(Settings("BugNetDLL_BugNetWebService_BugNetService"))).Port
         m_Server = New BugNetService.Program(port, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BugNetData.xml"))
         Dim thread As New Threading.Thread(AddressOf m_Server.Run) With {.IsBackground = True}
         thread.Start()

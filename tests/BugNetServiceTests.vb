@@ -19,15 +19,14 @@ Public Class BugNetServiceTests
     <Fact>
     Public Sub WrongPasswordIsRefusedAndShownAsError()
         Dim settings = BugNetHost.Settings()
-        Dim table As DataTable = Nothing
         settings("Password") = "falsch"
         Try
-            table = DbLayer.SelectProjects("anna")
+            DbLayer.InsertNewComment("anna", 20, "<p>abgelehnt</p>")
         Finally
             settings("Password") = "anna123"
         End Try
-        Assert.Equal(0, table.Rows.Count)
-        Assert.Contains("Fehler beim Auslesen der Projekte", Messages.Single())
+        Assert.Equal(0, DbLayer.SelectComments(20).Rows.Count)
+        Assert.Contains("Fehler beim Erstellen eines Kommentars", Messages.Single())
         Assert.Contains("Anmeldung fehlgeschlagen", Messages.Single())
         Messages.Clear()
     End Sub

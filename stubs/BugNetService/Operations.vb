@@ -85,7 +85,7 @@ Public Class Operations
         Return If(found.Length = 0, CStr(userName), CStr(found(0)("DisplayName")))
     End Function
 
-    ''' <summary>Every operation but TestLogin and DoNothing needs the password of a known user.</summary>
+    ''' <summary>Reading is open; every change needs the password of a known user.</summary>
     Private Sub CheckPassword(password As String)
         If Rows("Users", "Password = " & Quote(password)).Length = 0 Then Throw New UnauthorizedAccessException("Anmeldung fehlgeschlagen.")
     End Sub
@@ -225,13 +225,11 @@ Public Class Operations
 
 #Region "Select"
     Public Function SelectProjects(userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim projects = ProjectsOf(userName)
         Return Copy("Projects", If(projects Is Nothing OrElse userName = "", "", "ProjectId IN (" & String.Join(",", projects) & ")"), "ProjectId", "ProjectName")
     End Function
 
     Public Function SelectProjectUsers(userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim result = NewTable("ProjectUsers", "UserId:Int32", "Username", "DisplayName", "Count:Int32")
         Dim projects = ProjectsOf(userName)
         Dim members = Rows("ProjectMembers").Where(Function(r) projects Is Nothing OrElse projects.Contains(CInt(r("ProjectId")))).Select(Function(r) CStr(r("UserName"))).Distinct()
@@ -243,7 +241,6 @@ Public Class Operations
     End Function
 
     Public Function SelectBugNetData(username As String, password As String) As DataTable
-        CheckPassword(password)
         Dim result = NewTable("BugNetData", "ProjectId:Int32", "ProjectName", "Anzahl:Int32", "NotClosed:Int32")
         For Each g In IssuesOf(username).GroupBy(Function(r) CInt(r("ProjectId")))
             result.Rows.Add(g.Key, Lookup("Projects", "ProjectId", g.Key, "ProjectName"), g.Count(), g.Count(Function(r) Not IsClosed(r)))
@@ -252,48 +249,39 @@ Public Class Operations
     End Function
 
     Public Function SelectStatusCount(username As String, password As String) As DataTable
-        CheckPassword(password)
         Return Counts(username, "Status", "StatusId", "StatusName", "Offen", False)
     End Function
 
     Public Function SelectPriorityCount(username As String, password As String) As DataTable
-        CheckPassword(password)
         Return Counts(username, "Priorities", "PriorityId", "PriorityName", "Offen", False)
     End Function
 
     Public Function SelectTypeCount(username As String, password As String) As DataTable
-        CheckPassword(password)
         Return Counts(username, "Types", "IssueTypeId", "IssueTypeName", "Offen", False)
     End Function
 
     Public Function SelectStatusCountPerProject(username As String, password As String) As DataTable
-        CheckPassword(password)
         Return Counts(username, "Status", "StatusId", "StatusName", "NotClosed", True)
     End Function
 
     Public Function SelectPriorityCountPerProject(username As String, password As String) As DataTable
-        CheckPassword(password)
         Return Counts(username, "Priorities", "PriorityId", "PriorityName", "NotClosed", True)
     End Function
 
     Public Function SelectTypeCountPerProject(username As String, password As String) As DataTable
-        CheckPassword(password)
         Return Counts(username, "Types", "IssueTypeId", "IssueTypeName", "NotClosed", True)
     End Function
 
     Public Function SelectIssues(username As String, password As String, filtertext As String) As DataTable
-        CheckPassword(password)
         Return Filtered(IssueView(IssuesOf(username)), filtertext)
     End Function
 
     Public Function SelectListIssues(listId As Integer, filtertext As String, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim members = Rows("ListIssues", "ListId = " & listId).Select(Function(r) CInt(r("IssueId"))).ToList()
         Return Filtered(IssueView(IssuesOf(userName).Where(Function(r) members.Contains(CInt(r("IssueId"))))), filtertext)
     End Function
 
     Public Function SelectLists(username As String, password As String) As DataTable
-        CheckPassword(password)
         Dim result = NewTable("Lists", "Id:Int32", "Name", "Count:Int32", "IsFilterList:Boolean")
         For Each list In Rows("Lists", "UserName = " & Quote(username))
             result.Rows.Add(list("Id"), list("Name"), Rows("ListIssues", "ListId = " & CInt(list("Id"))).Length, list("IsFilterList"))
@@ -302,50 +290,41 @@ Public Class Operations
     End Function
 
     Public Function SelectStatus(userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("Status", "", "StatusId", "StatusName", "StatusImageUrl", "IsClosed")
     End Function
 
     Public Function SelectAllStatus(userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("Status", "", "StatusName")
     End Function
 
     Public Function SelectOpenStatus(userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("Status", "IsClosed = False", "StatusName")
     End Function
 
     Public Function SelectPriorities(userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim result = Copy("Priorities", "", "PriorityId", "PriorityName", "PriorityImageUrl")
         result.Columns("PriorityId").ColumnName = "priorityid"
         Return result
     End Function
 
     Public Function SelectTypes(userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("Types", "", "IssueTypeId", "IssueTypeName", "IssueTypeImageUrl")
     End Function
 
     Public Function SelectResolutions(issues As String, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("Resolutions", "", "ResolutionId", "ResolutionName")
     End Function
 
     Public Function SelectMileStonesByIssues(issues As String, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("Milestones", ProjectsOfIssues(issues), "MilestoneId", "MilestoneName", "ProjectId")
     End Function
 
     Public Function SelectCategories(issueIds As String, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("Categories", If(String.IsNullOrEmpty(issueIds), "", ProjectsOfIssues(issueIds)), "CategoryId", "CategoryName", "ProjectId")
     End Function
 
     ''' <summary>The members of the issues' projects.</summary>
     Public Function SelectAssignedUsers(issues As String, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim members = Rows("ProjectMembers", ProjectsOfIssues(issues)).Select(Function(r) CStr(r("UserName"))).Distinct().ToList()
         Dim result = NewTable("AssignedUsers", "UserId:Int32", "UserName", "DisplayName")
         For Each user In Rows("Users").Where(Function(r) members.Contains(CStr(r("UserName"))))
@@ -355,12 +334,10 @@ Public Class Operations
     End Function
 
     Public Function SelectDescription(issueId As Integer, userName As String, password As String) As String
-        CheckPassword(password)
         Return CStr(IssueRow(issueId)("IssueDescription"))
     End Function
 
     Public Function SelectComments(issueId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim result = Copy("Comments", "IssueId = " & issueId, "CommentId", "Comment", "DateCreated", "UserName")
         result.Columns.Add("FullUserName", GetType(String))
         For Each row As DataRow In result.Rows
@@ -370,7 +347,6 @@ Public Class Operations
     End Function
 
     Public Function SelectAttachments(issueId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim result = Copy("Attachments", "IssueId = " & issueId, "IssueAttachmentId", "FileName", "FileSize", "Description", "UserName", "DateCreated")
         result.Columns.Add("FullUserName", GetType(String))
         For Each row As DataRow In result.Rows
@@ -381,17 +357,14 @@ Public Class Operations
 
     ''' <summary>The attachment's file name, which the client appends to its attachment page.</summary>
     Public Function OpenAttachment(AttachmentId As Integer, userName As String, password As String) As String
-        CheckPassword(password)
         Return Lookup("Attachments", "IssueAttachmentId", AttachmentId, "FileName")
     End Function
 
     Public Function SelectHistory(issueId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("History", "IssueId = " & issueId, "HistoryId", "IssueId", "CreatedUserName", "FieldChanged", "OldValue", "NewValue", "DateCreated")
     End Function
 
     Public Function SelectNotifications(issueId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim result = NewTable("Notifications", "NotificationUsername", "NotificationDisplayName", "NotificationEmail")
         For Each n In Rows("Notifications", "IssueId = " & issueId)
             result.Rows.Add(n("UserName"), DisplayName(n("UserName")), Rows("Users", "UserName = " & Quote(CStr(n("UserName")))).Select(Function(u) CStr(u("Email"))).FirstOrDefault())
@@ -400,62 +373,51 @@ Public Class Operations
     End Function
 
     Public Function SelectSubIssues(issueId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return IssueView(Rows("Issues", "ParentIssueId = " & issueId))
     End Function
 
     Public Function SelectParentIssues(issueId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim parent = IssueRow(issueId)("ParentIssueId")
         Return IssueView(If(parent Is DBNull.Value, {}, Rows("Issues", "IssueId = " & CInt(parent))))
     End Function
 
     Public Function SelectRevision(issueId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("Revisions", "IssueId = " & issueId, "Revision", "Author", "Message", "RevisionDate")
     End Function
 
     Public Function SelectWorkReports(issueId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("WorkReports", "IssueId = " & issueId, "UserName", "Duration", "Comment", "WorkDate")
     End Function
 
     Public Function SelectGroups(userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("Groups", "", "GroupId", "GroupName")
     End Function
 
     Public Function SelectGroupUsers(groupId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim members = Rows("GroupUsers", "GroupId = " & groupId).Select(Function(r) Quote(CStr(r("UserName")))).ToList()
         Return Copy("Users", "UserName IN (" & If(members.Count = 0, "''", String.Join(",", members)) & ")", "UserId", "UserName", "DisplayName")
     End Function
 
     Public Function SelectNonGroupUsers(groupId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim members = Rows("GroupUsers", "GroupId = " & groupId).Select(Function(r) Quote(CStr(r("UserName")))).ToList()
         Return Copy("Users", "UserName NOT IN (" & If(members.Count = 0, "''", String.Join(",", members)) & ")", "UserId", "UserName", "DisplayName")
     End Function
 
     Public Function SelectInternStatus(userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("InternStatus", "", "Id", "Status")
     End Function
 
     Public Function SelectListFilter(listId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Return Copy("ListFilters", "ListId = " & listId, "Status", "Project", "Milestone", "Category", "Priority", "Assigned", "Type", "SearchText")
     End Function
 
     ''' <summary>The user's columns in display order.</summary>
     Public Function SelectColumnView(username As String, password As String) As DataTable
-        CheckPassword(password)
         Dim view As New DataView(T("ColumnViews"), "UserName = " & Quote(username), "Order", DataViewRowState.CurrentRows)
         Return view.ToTable("ColumnView", False, "ColumnName", "Width", "Visible", "Order")
     End Function
 
     Public Function SelectMails(issueId As Integer, userName As String, password As String) As DataTable
-        CheckPassword(password)
         Dim result = NewTable("Mails", "Id:Int32", "Created:DateTime", "FullUsername", "IssuId:Int32", "MailHeader", "Mail:Byte[]")
         For Each m In Rows("Mails", "IssueId = " & issueId)
             result.Rows.Add(m("Id"), m("Created"), DisplayName(m("UserName")), m("IssueId"), m("MailHeader"), m("Mail"))

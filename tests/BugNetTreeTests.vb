@@ -1,0 +1,29 @@
+Imports BugNetDLL
+
+''' <summary>ucBugNet, as the example host shows it, against the service replacement.</summary>
+Public Class BugNetTreeTests
+    Inherits BugNetTestBase
+
+    Private Shared Function Tree(control As ucBugNet) As TreeView
+        Return Part(Of TreeView)(control, "trvBugNet")
+    End Function
+
+    <Fact>
+    Public Sub TreeShowsCountsPerStatusPriorityTypeUserAndList()
+        Using window As New Form, control As New ucBugNet With {.Dock = DockStyle.Fill}
+            window.Controls.Add(control)
+            window.Show()
+            Application.DoEvents()
+            Dim nodes = Tree(control).Nodes
+            Dim texts = Function(key As String) nodes(key).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToList()
+            Assert.Contains("Neu  5 (5)", texts("nStatus"))
+            Assert.Contains("Geschlossen  0 (1)", texts("nStatus"))
+            Assert.NotEmpty(texts("nPriority"))
+            Assert.NotEmpty(texts("nTyp"))
+            Assert.Contains("Sprint 12 3", texts("nBenutzerListen"))
+            Assert.Equal(3, nodes("nBenutzer").Nodes.Count)
+            Dim neu = nodes("nStatus").Nodes.Cast(Of TreeNode).First(Function(n) n.Text.StartsWith("Neu"))
+            Assert.Contains(neu.Nodes.Cast(Of TreeNode), Function(n) n.Text = "Alpha 1 (1)")
+        End Using
+    End Sub
+End Class
