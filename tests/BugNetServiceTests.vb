@@ -59,7 +59,7 @@ Public Class BugNetServiceTests
                 Assert.True(pair.Value.Columns.Contains(column), column & " in " & pair.Key)
             Next
         Next
-        Assert.Equal(DbLayer.SelectAllStatus().Rows.Count, DbLayer.SelectStatus().Rows.Count)
+        Assert.Equal(DbLayer.SelectStatus().Rows.Count + 1, DbLayer.SelectAllStatus().Rows.Count)
         Assert.True(DbLayer.SelectOpenStatus().Rows.Count < DbLayer.SelectAllStatus().Rows.Count)
         Assert.Equal("<p>Absturz beim Speichern</p><p>Schritte zum Nachstellen: ...</p>", DbLayer.SelectDescription(1))
         Assert.Equal("log.txt", DbLayer.OpenAttachment(1))

@@ -13,7 +13,8 @@ Public Class FNewIssue
         Try
             cmbProject.DisplayMember = "ProjectName"
             cmbProject.ValueMember = "ProjectId"
-            cmbProject.DataSource = DbLayer.SelectProjects(My.Settings.UserName)
+            ' Without the "_Alle Projekte" entry of the filter boxes.
+            cmbProject.DataSource = New DataView(DbLayer.SelectProjects(My.Settings.UserName), "ProjectId <> 0", "", DataViewRowState.CurrentRows)
             cmbProject.SelectedIndex = -1
         Catch ex As Exception
             MsgBox("Fehler beim Laden der Projekte!" & vbNewLine & ex.ToString, MsgBoxStyle.Exclamation)

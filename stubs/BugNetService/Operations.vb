@@ -224,9 +224,18 @@ Public Class Operations
 #End Region
 
 #Region "Select"
+    ' The lists the client's filter boxes are bound to start with their "_Alle ..." entry (id 0).
+    Private Shared Function WithAll(table As DataTable, nameColumn As String, allName As String) As DataTable
+        Dim row = table.NewRow()
+        row(nameColumn) = allName
+        If table.Columns(0).ColumnName <> nameColumn Then row(0) = 0
+        table.Rows.InsertAt(row, 0)
+        Return table
+    End Function
+
     Public Function SelectProjects(userName As String, password As String) As DataTable
         Dim projects = ProjectsOf(userName)
-        Return Copy("Projects", If(projects Is Nothing OrElse userName = "", "", "ProjectId IN (" & String.Join(",", projects) & ")"), "ProjectId", "ProjectName")
+        Return WithAll(Copy("Projects", If(projects Is Nothing OrElse userName = "", "", "ProjectId IN (" & String.Join(",", projects) & ")"), "ProjectId", "ProjectName"), "ProjectName", "_Alle Projekte")
     End Function
 
     Public Function SelectProjectUsers(userName As String, password As String) As DataTable
@@ -294,7 +303,7 @@ Public Class Operations
     End Function
 
     Public Function SelectAllStatus(userName As String, password As String) As DataTable
-        Return Copy("Status", "", "StatusName")
+        Return WithAll(Copy("Status", "", "StatusName"), "StatusName", "_Alle Status")
     End Function
 
     Public Function SelectOpenStatus(userName As String, password As String) As DataTable
@@ -304,11 +313,11 @@ Public Class Operations
     Public Function SelectPriorities(userName As String, password As String) As DataTable
         Dim result = Copy("Priorities", "", "PriorityId", "PriorityName", "PriorityImageUrl")
         result.Columns("PriorityId").ColumnName = "priorityid"
-        Return result
+        Return WithAll(result, "PriorityName", "_Alle Prioritäten")
     End Function
 
     Public Function SelectTypes(userName As String, password As String) As DataTable
-        Return Copy("Types", "", "IssueTypeId", "IssueTypeName", "IssueTypeImageUrl")
+        Return WithAll(Copy("Types", "", "IssueTypeId", "IssueTypeName", "IssueTypeImageUrl"), "IssueTypeName", "_Alle Typen")
     End Function
 
     Public Function SelectResolutions(issues As String, userName As String, password As String) As DataTable
