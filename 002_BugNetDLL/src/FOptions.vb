@@ -34,10 +34,9 @@ Public Class FOptions
     End Sub
 
     Private Sub lbLists_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lbLists.SelectedIndexChanged
-        Dim row = TryCast(lbLists.SelectedItem, DataRowView)
-        If row Is Nothing Then Return
-        txtListName.Text = CStr(row("Name"))
-        cbFilterList.Checked = CBool(row("IsFilterList"))
+        Dim row = If(lbLists.SelectedIndex < 0, Nothing, TryCast(lbLists.SelectedItem, DataRowView))
+        txtListName.Text = If(row Is Nothing, "", CStr(row("Name")))
+        cbFilterList.Checked = row IsNot Nothing AndAlso CBool(row("IsFilterList"))
     End Sub
 
     Private Function CheckListName() As Boolean
