@@ -19,6 +19,9 @@ Public Module BugNetHost
         Settings("BugNetDLL_BugNetWebService_BugNetService") = "http://localhost:" & port & "/BugNetService.asmx"
         Settings("UserName") = "anna"
         Settings("Password") = "anna123"
+        ' No windows or expanded nodes from an earlier run (AddinSave saves the settings).
+        Settings("LastOpenForms") = ""
+        Settings("LastExpandetNodes") = ""
         m_Server = New BugNetService.Program(port, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BugNetData.xml"))
         Dim thread As New Threading.Thread(AddressOf m_Server.Run) With {.IsBackground = True}
         thread.Start()

@@ -88,6 +88,7 @@ Public Class BugNetServiceTests
         Assert.NotEmpty(expected)
         Assert.True(expected.Count < all.Rows.Count)
         Assert.Equal(expected, Ids(filtered))
+        Assert.Equal(0, DbLayer.SelectIssues("IssueId = -1").Rows.Count)
     End Sub
 
     <Fact>

@@ -1,0 +1,251 @@
+Imports BugNetDLL
+
+''' <summary>The list windows that ucBugNet opens, driven as a user drives them.</summary>
+Public Class BugNetViewTests
+    Inherits BugNetTestBase
+
+    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional what As String = "")
+        Dim until = Date.Now.AddSeconds(10)
+        While Not condition() AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Assert.True(condition(), what)
+    End Sub
+
+    ''' <summary>Double-clicks the child of a root node whose text starts with the given label.</summary>
+    Private Shared Function Open(control As ucBugNet, root As String, label As String) As FBugView
+        Dim node = Part(Of TreeView)(control, "trvBugNet").Nodes(root).Nodes.Cast(Of BugNode).First(Function(n) n.ValueText = label)
+        Dim before = control.OpenForms.Count
+        GetType(ucBugNet).GetMethod("NodeDblClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {node})
+        Assert.Equal(before + 1, control.OpenForms.Count)
+        Return control.OpenForms.Values.Last()
+    End Function
+
+    Private Shared Function Grid(view As FBugView) As DataGridView
+        Return Part(Of DataGridView)(view, "dgvBugNet")
+    End Function
+
+    Private Shared Function TableIds(table As DataTable) As List(Of Integer)
+        Return table.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("IssueId"))).OrderBy(Function(i) i).ToList()
+    End Function
+
+    Private Shared Function Rows(view As FBugView) As List(Of DataRow)
+        Return Grid(view).Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView).Row).ToList()
+    End Function
+
+    Private Shared Function Ids(view As FBugView) As List(Of Integer)
+        Return Rows(view).Select(Function(r) CInt(r("IssueId"))).OrderBy(Function(i) i).ToList()
+    End Function
+
+    Private Shared Function Host() As (Form, ucBugNet)
+        Dim window As New Form
+        Dim control As New ucBugNet With {.Dock = DockStyle.Fill}
+        window.Controls.Add(control)
+        window.Show()
+        Application.DoEvents()
+        Return (window, control)
+    End Function
+
+    <Fact>
+    Public Sub EachKindOfNodeOpensItsListAndTheWindowsComeBackAfterARestart()
+        Dim settings = BugNetHost.Settings()
+        Dim keys As List(Of String)
+        Dim openStatus = DbLayer.SelectOpenStatus().Rows.Cast(Of DataRow).Select(Function(r) CStr(r("StatusName"))).ToList()
+        Dim first = Host()
+        Try
+            Dim control = first.Item2
+            Dim status = Open(control, "nStatus", "Neu")
+            Assert.Equal(DbLayer.SelectIssues("StatusName = 'Neu'").Rows.Count, Rows(status).Count)
+            Assert.All(Rows(status), Sub(r) Assert.Equal("Neu", r("StatusName")))
+            Dim priority = Open(control, "nPriority", "Hoch")
+            Assert.NotEmpty(Rows(priority))
+            Assert.All(Rows(priority), Sub(r) Assert.True(CStr(r("PriorityName")) = "Hoch" AndAlso openStatus.Contains(CStr(r("StatusName")))))
+            Dim type = Open(control, "nTyp", "Fehler")
+            Assert.All(Rows(type), Sub(r) Assert.Equal("Fehler", r("IssueTypeName")))
+            Dim user = Open(control, "nBenutzer", "bernd")
+            Assert.NotEmpty(Rows(user))
+            Assert.All(Rows(user), Sub(r) Assert.Equal("bernd", r("AssignedUsername")))
+            Dim list = Open(control, "nBenutzerListen", "Sprint 12")
+            Assert.Equal(TableIds(DbLayer.SelectListIssues(1, "")), Ids(list))
+            list.Size = New Size(900, 500)
+            keys = control.OpenForms.Keys.ToList()
+            control.AddinSave()
+        Finally
+            first.Item1.Dispose()
+        End Try
+        For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
+            f.Close()
+        Next
+        Assert.Equal(5, CStr(settings("LastOpenForms")).Split("$"c).Count(Function(r) r <> ";"))
+
+        Dim second = Host()
+        Try
+            Dim restored = second.Item2.OpenForms
+            Assert.Equal(keys, restored.Keys.ToList())
+            Dim list = restored.Values.Last()
+            Assert.Equal(New Size(900, 500), list.Size)
+            Assert.Equal(TableIds(DbLayer.SelectListIssues(1, "")), Ids(list))
+            Assert.Equal(1, list.ListId)
+            Assert.True(list.IsUserdefineList)
+        Finally
+            second.Item1.Dispose()
+            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
+                f.Close()
+            Next
+            settings("LastOpenForms") = ""
+        End Try
+    End Sub
+
+    Private Shared Function Box(view As FBugView, name As String) As TORTERIO.CheckBoxComboBox.CheckBoxComboBox
+        Return Part(Of TORTERIO.CheckBoxComboBox.CheckBoxComboBox)(view, name)
+    End Function
+
+    Private Shared Function GetFilter(view As FBugView) As String
+        Return CStr(GetType(FBugView).GetMethod("GetFilter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, Nothing))
+    End Function
+
+    <Fact>
+    Public Sub FilterBoxesAndDateRangeReloadAStatusList()
+        Dim window = Host()
+        Try
+            Dim view = Open(window.Item2, "nStatus", "Neu")
+            Dim projects = Box(view, "cbcbProject")
+            Assert.True(projects.CheckBoxItems.Single(Function(i) i.ComboBoxItem.Name = "_Alle Projekte").Checked)
+            projects.CheckBoxItems.Single(Function(i) i.ComboBoxItem.Name = "Beta").Checked = True
+            Assert.Contains("(ProjectName = 'Beta')", GetFilter(view))
+            Assert.False(projects.CheckBoxItems.Single(Function(i) i.ComboBoxItem.Name = "_Alle Projekte").Checked)
+            WaitFor(Function() Rows(view).All(Function(r) CStr(r("ProjectName")) = "Beta"), "Beta")
+            Assert.NotEmpty(Rows(view))
+
+            Part(Of CheckBox)(view, "cbFProjekte").CheckState = CheckState.Indeterminate
+            Assert.Contains("(ProjectName <> 'Beta')", GetFilter(view))
+            WaitFor(Function() Rows(view).Count > 0 AndAlso Rows(view).All(Function(r) CStr(r("ProjectName")) <> "Beta" AndAlso CStr(r("StatusName")) = "Neu"), "nicht Beta")
+
+            Part(Of DateTimePicker)(view, "dtpVonDate").Value = New Date(2026, 11, 1)
+            Part(Of CheckBox)(view, "cbFVon").CheckState = CheckState.Checked
+            Assert.Contains("DateCreated >= #11/01/2026 00:00:00#", GetFilter(view))
+            WaitFor(Function() Rows(view).All(Function(r) CDate(r("DateCreated")) >= New Date(2026, 11, 1)), "Datum")
+            Assert.Equal(TableIds(DbLayer.SelectIssues("StatusName = 'Neu' AND ProjectName <> 'Beta' AND DateCreated >= #11/01/2026#")), Ids(view))
+        Finally
+            window.Item1.Dispose()
+            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
+                f.Close()
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RowsDroppedIntoAUserListAreAddedAndRemovedAgain()
+        Dim window = Host()
+        Try
+            Dim control = window.Item2
+            Dim list = Open(control, "nBenutzerListen", "Sprint 12")
+            Dim status = Open(control, "nStatus", "Rückfrage")
+            Dim dropped = Grid(status).Rows.Cast(Of DataGridViewRow).First(Function(r) Not Ids(list).Contains(CInt(r.Cells("colIssueID").Value)))
+            Dim issueId = CInt(dropped.Cells("colIssueID").Value)
+            Grid(status).ClearSelection()
+            dropped.Selected = True
+            Dim data As New DataObject(Grid(status).SelectedRows)
+            Dim drop = GetType(FBugView).GetMethod("dgvBugNet_DragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            drop.Invoke(list, {Grid(list), New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)})
+            Assert.Contains(issueId, Ids(list))
+            Assert.Contains(issueId, TableIds(DbLayer.SelectListIssues(1, "")))
+
+            Grid(list).ClearSelection()
+            Grid(list).Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("colIssueID").Value) = issueId).Selected = True
+            Part(Of ToolStripMenuItem)(list, "tsmiRemove").PerformClick()
+            Assert.DoesNotContain(issueId, Ids(list))
+            Assert.DoesNotContain(issueId, TableIds(DbLayer.SelectListIssues(1, "")))
+        Finally
+            window.Item1.Dispose()
+            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
+                f.Close()
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DetailTabsShowTheSelectedIssue()
+        Dim window = Host()
+        Try
+            Dim view = Open(window.Item2, "nPriority", "Blocker")
+            Grid(view).ClearSelection()
+            Grid(view).Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("colIssueID").Value) = 1).Selected = True
+            Application.DoEvents()
+            Dim tabs = Part(Of TabControl)(view, "tcProperties").TabPages.Cast(Of TabPage).Select(Function(t) t.Text).ToList()
+            Assert.Contains("Anhänge (2)", tabs)
+            Assert.Contains("Mails (1)", tabs)
+            Assert.Contains("Benachrichtigungen (2)", tabs)
+            Assert.True(Part(Of DataGridView)(view, "dgvComments").Rows.Count >= 2)
+            Assert.Contains(Part(Of DataGridView)(view, "dgvComments").Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("colComCommand").Value).Contains("großen Dateien"))
+        Finally
+            window.Item1.Dispose()
+            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
+                f.Close()
+            Next
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ColumnLayoutSurvivesItsSerializedForm()
+        Dim window = Host()
+        Try
+            Dim view = Open(window.Item2, "nTyp", "Idee")
+            Dim title = Grid(view).Columns("colTitle")
+            Dim order = Function() Grid(view).Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).Select(Function(c) c.Name).ToList()
+            title.Width = 321
+            title.DisplayIndex = 0
+            Dim savedOrder = order()
+            Dim saved = view.GetSerializedColumnWidth()
+            title.Width = 50
+            title.DisplayIndex = 5
+            view.SetSerializedColumnWidth(saved)
+            Assert.Equal(321, title.Width)
+            Assert.Equal(savedOrder(0), order()(0))
+        Finally
+            window.Item1.Dispose()
+            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
+                f.Close()
+            Next
+        End Try
+    End Sub
+End Class
+
+''' <summary>The parts of the tree and the issue table that need no window.</summary>
+Public Class BugNetPartsTests
+    <Fact>
+    Public Sub BugNodeCountReplacesItsSuffixAndExpandByNameFindsDescendants()
+        Dim root As New BugNode("Status", "nStatus")
+        Dim child As New BugNode("Neu", "nNeu", "5")
+        root.Nodes.Add(child)
+        child.Nodes.Add(New BugNode("Alpha", "1", "2 (2)"))
+        Assert.Equal("Neu 5", child.Text)
+        child.Count = "7"
+        Assert.Equal("Neu 7", child.Text)
+        Assert.Equal("Neu", child.ValueText)
+        Using tree As New TreeView
+            tree.Nodes.Add(root)
+            root.ExpandByName("NNEU")
+            Assert.True(child.IsExpanded)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FinishIssuesPicksTheImagesByStatusPriorityAndType()
+        Dim table As New DataTable
+        For Each c In {"IssueTitle", "StatusImageUrl", "PriorityName", "IssueTypeName"}
+            table.Columns.Add(c, GetType(String))
+        Next
+        table.Rows.Add("A &amp; B", "05.png", "Hoch", "Fehler")
+        table.Rows.Add("C", "", "Normal", "Sonstiges")
+        DbLayer.FinishIssues(table)
+        Assert.Equal("A & B", table.Rows(0)("IssueTitle"))
+        Assert.IsType(Of Bitmap)(table.Rows(0)("StatusImage"))
+        Assert.IsType(Of Bitmap)(table.Rows(0)("PriorityImage"))
+        Assert.IsType(Of Bitmap)(table.Rows(0)("TypeImage"))
+        Assert.IsType(Of Bitmap)(table.Rows(1)("StatusImage"))
+        Assert.Equal(New Size(16, 16), CType(table.Rows(1)("PriorityImage"), Bitmap).Size)
+        Assert.True(table.Rows(1).IsNull("TypeImage"))
+    End Sub
+End Class
