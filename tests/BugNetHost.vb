@@ -7,6 +7,10 @@ Imports System.Configuration
 Public Module BugNetHost
     Private m_Server As BugNetService.Program
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>The button a message box is answered with; None closes it.</summary>
+    Public Answer As DialogResult = DialogResult.None
+    ''' <summary>Called for each other form that is open while a test waits in a modal loop.</summary>
+    Public DialogHandler As Action(Of Form)
 
     Public Sub EnsureService()
         If m_Server IsNot Nothing Then Return
@@ -37,8 +41,13 @@ Public Module BugNetHost
     Public Sub CloseMessageBoxes(sender As Object, e As EventArgs)
         For Each form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
             Messages.Add(CStr(form.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(form)))
-            form.Close()
+            If Answer = DialogResult.None Then form.Close() Else form.DialogResult = Answer
         Next
+        If DialogHandler IsNot Nothing Then
+            For Each form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.GetType().Name <> "MessageBoxForm").ToList()
+                DialogHandler(form)
+            Next
+        End If
     End Sub
 
     ''' <summary>A designer control of a form, by its field name.</summary>
@@ -67,6 +76,8 @@ Public MustInherit Class BugNetTestBase
 
     Public Sub Dispose() Implements IDisposable.Dispose
         m_Closer.Dispose()
+        Answer = DialogResult.None
+        DialogHandler = Nothing
         Dim shown = String.Join(" | ", Messages)
         Messages.Clear()
         Assert.True(shown = "", "Meldung: " & shown)

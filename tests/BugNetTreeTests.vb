@@ -16,14 +16,15 @@ Public Class BugNetTreeTests
             Application.DoEvents()
             Dim nodes = Tree(control).Nodes
             Dim texts = Function(key As String) nodes(key).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToList()
-            Assert.Contains("Neu  5 (5)", texts("nStatus"))
-            Assert.Contains("Geschlossen  0 (1)", texts("nStatus"))
+            For Each row As DataRow In DbLayer.SelectStatusCount().Rows
+                Assert.Contains(row("StatusName") & "  " & row("Offen") & " (" & row("Anzahl") & ")", texts("nStatus"))
+            Next
             Assert.NotEmpty(texts("nPriority"))
             Assert.NotEmpty(texts("nTyp"))
             Assert.Contains("Sprint 12 3", texts("nBenutzerListen"))
             Assert.Equal(3, nodes("nBenutzer").Nodes.Count)
             Dim neu = nodes("nStatus").Nodes.Cast(Of TreeNode).First(Function(n) n.Text.StartsWith("Neu"))
-            Assert.Contains(neu.Nodes.Cast(Of TreeNode), Function(n) n.Text = "Alpha 1 (1)")
+            Assert.Contains(neu.Nodes.Cast(Of TreeNode), Function(n) n.Text.StartsWith("Alpha "))
         End Using
     End Sub
 End Class

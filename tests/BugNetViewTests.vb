@@ -107,6 +107,12 @@ Public Class BugNetViewTests
 
     <Fact>
     Public Sub FilterBoxesAndDateRangeReloadAStatusList()
+        ' As under Application.Run, the window posts its reloads to the UI thread's context, which
+        ' DoEvents runs; the proxy's background calls then wait for the pump, so they must not use
+        ' up the connections to the service.
+        Dim context = Threading.SynchronizationContext.Current
+        System.Net.ServicePointManager.DefaultConnectionLimit = 100
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
         Dim window = Host()
         Try
             Dim view = Open(window.Item2, "nStatus", "Neu")
@@ -128,6 +134,7 @@ Public Class BugNetViewTests
             WaitFor(Function() Rows(view).All(Function(r) CDate(r("DateCreated")) >= New Date(2026, 11, 1)), "Datum")
             Assert.Equal(TableIds(DbLayer.SelectIssues("StatusName = 'Neu' AND ProjectName <> 'Beta' AND DateCreated >= #11/01/2026#")), Ids(view))
         Finally
+            Threading.SynchronizationContext.SetSynchronizationContext(context)
             window.Item1.Dispose()
             For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
                 f.Close()

@@ -2,6 +2,14 @@ Imports System.IO
 Imports TORTERIO
 
 Public Class FileCopyTests
+    Implements IDisposable
+
+    Private ReadOnly m_Context As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Threading.SynchronizationContext.SetSynchronizationContext(m_Context)
+    End Sub
+
     Public Sub New()
         ' Without a context the copy reports progress and its end from the thread pool, whichever
         ' window an earlier test left behind on this thread.
