@@ -27,4 +27,26 @@ Public Class BugNetTreeTests
             Assert.Contains(neu.Nodes.Cast(Of TreeNode), Function(n) n.Text.StartsWith("Alpha "))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ConnectionCheckShowsTheNotConnectedButton()
+        Dim settings = BugNetHost.Settings()
+        Using window As New Form, control As New ucBugNet With {.Dock = DockStyle.Fill}
+            window.Controls.Add(control)
+            window.Show()
+            Application.DoEvents()
+            Dim button = Part(Of ToolStripButton)(control, "tsbNotConnected")
+            Assert.False(button.Visible)
+            settings("Password") = "falsch"
+            Try
+                Assert.False(control.CheckConnection())
+            Finally
+                settings("Password") = "anna123"
+            End Try
+            Assert.True(button.Visible)
+            Assert.Equal("Sie sind nicht Angemeldet!", button.ToolTipText)
+            Assert.True(control.CheckConnection())
+            Assert.False(button.Visible)
+        End Using
+    End Sub
 End Class
