@@ -49,4 +49,23 @@ Public Class BugNetTreeTests
             Assert.False(button.Visible)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TimerRefreshShowsTheNewListCount()
+        Using window As New Form, control As New ucBugNet With {.Dock = DockStyle.Fill}
+            window.Controls.Add(control)
+            window.Show()
+            Application.DoEvents()
+            Dim lists = Tree(control).Nodes("nBenutzerListen")
+            Dim count = Function() CInt(CType(lists.Nodes("1"), BugNode).Count)
+            Dim before = count()
+            DbLayer.InsertListIssue(17, 1)
+            Try
+                GetType(ucBugNet).GetMethod("tRefresh_Tick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {Nothing, EventArgs.Empty})
+                Assert.Equal(before + 1, count())
+            Finally
+                DbLayer.DeleteListIssue(17, 1)
+            End Try
+        End Using
+    End Sub
 End Class
