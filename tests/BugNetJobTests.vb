@@ -129,11 +129,12 @@ Public Class BugNetJobTests
     <Fact>
     Public Sub ExcelExportWritesTheListsRows()
         Dim folder = IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "ELDATIA-View\Themenbericht")
-        Dim before = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder, "*.xls"), {})
+        Dim start = Date.Now.AddSeconds(-1)
         Try
             Dim view = Open("nPriority", "Normal")
             Part(Of Button)(view, "tExcelExport").PerformClick()
-            Dim file = IO.Directory.GetFiles(folder, "*.xls").Except(before).Single()
+            ' The name holds the minute, so a run in the same minute writes over the last one.
+            Dim file = IO.Directory.GetFiles(folder, "*.xls").Single(Function(f) IO.File.GetLastWriteTime(f) >= start)
             Using stream = IO.File.OpenRead(file)
                 Dim sheet = New HSSFWorkbook(stream).GetSheetAt(0)
                 Assert.Equal(Ids(view).Count, sheet.LastRowNum)

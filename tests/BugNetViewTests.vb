@@ -217,6 +217,30 @@ Public Class BugNetViewTests
             Next
         End Try
     End Sub
+
+    <Fact>
+    Public Sub ContextMenuCommentGoesThroughItsDialog()
+        Dim window = Host()
+        Try
+            Dim view = Open(window.Item2, "nStatus", "Bestätigt")
+            Dim issueId = Ids(view).First()
+            Grid(view).ClearSelection()
+            Grid(view).Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("colIssueID").Value) = issueId).Selected = True
+            DialogHandler = Sub(form)
+                                If TypeOf form Is FNewComment Then
+                                    Part(Of TextBox)(form, "txtComment").Text = "Aus dem Kontextmenü"
+                                    Part(Of Button)(form, "OK_Button").PerformClick()
+                                End If
+                            End Sub
+            Part(Of ToolStripMenuItem)(view, "tsmiAddComment").PerformClick()
+            Assert.Contains(DbLayer.SelectComments(issueId).Rows.Cast(Of DataRow), Function(r) CStr(r("Comment")) = "Aus dem Kontextmenü")
+        Finally
+            window.Item1.Dispose()
+            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
+                f.Close()
+            Next
+        End Try
+    End Sub
 End Class
 
 ''' <summary>The parts of the tree and the issue table that need no window.</summary>
