@@ -31,7 +31,7 @@ Public Class Program
         m_Listener.Start()
     End Sub
 
-    ''' <summary>Answers requests one after the other until Stop.</summary>
+    ''' <summary>Answers requests one after the other.</summary>
     Public Sub Run()
         While m_Listener.IsListening
             Dim context As HttpListenerContext
@@ -46,10 +46,6 @@ Public Class Program
                 Console.Error.WriteLine(ex)
             End Try
         End While
-    End Sub
-
-    Public Sub [Stop]()
-        m_Listener.Stop()
     End Sub
 
     Private Sub Answer(context As HttpListenerContext)
