@@ -1,4 +1,4 @@
-Imports BugNetDLL
+﻿Imports BugNetDLL
 
 ''' <summary>ucBugNet, as the example host shows it, against the service replacement.</summary>
 Public Class BugNetTreeTests
@@ -29,7 +29,7 @@ Public Class BugNetTreeTests
     End Sub
 
     <Fact>
-    Public Sub ConnectionCheckShowsTheNotConnectedButton()
+    Public Sub ConnectionCheckShowsTheNotConnectedButtonForAWrongPasswordAndAStoppedService()
         Dim settings = BugNetHost.Settings()
         Using window As New Form, control As New ucBugNet With {.Dock = DockStyle.Fill}
             window.Controls.Add(control)
@@ -47,6 +47,21 @@ Public Class BugNetTreeTests
             Assert.Equal("Sie sind nicht Angemeldet!", button.ToolTipText)
             Assert.True(control.CheckConnection())
             Assert.False(button.Visible)
+
+            ' The service stopped: nothing answers at its address.
+            Dim url = settings("BugNetDLL_BugNetWebService_BugNetService")
+            Dim probe As New System.Net.Sockets.TcpListener(System.Net.IPAddress.Loopback, 0)
+            probe.Start()
+            settings("BugNetDLL_BugNetWebService_BugNetService") = "http://localhost:" & CType(probe.LocalEndpoint, System.Net.IPEndPoint).Port & "/BugNetService.asmx"
+            probe.Stop()
+            Try
+                Assert.False(control.CheckConnection())
+            Finally
+                settings("BugNetDLL_BugNetWebService_BugNetService") = url
+                DbLayer.ReConnectServiece()
+            End Try
+            Assert.True(button.Visible)
+            Assert.Equal("Es konnte keine Verbindung zum BugNet erstellt werden!", button.ToolTipText)
         End Using
     End Sub
 

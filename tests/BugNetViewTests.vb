@@ -1,4 +1,4 @@
-Imports BugNetDLL
+﻿Imports BugNetDLL
 
 ''' <summary>The list windows that ucBugNet opens, driven as a user drives them.</summary>
 Public Class BugNetViewTests
@@ -218,22 +218,55 @@ Public Class BugNetViewTests
         End Try
     End Sub
 
+    ''' <summary>Selects one issue, then answers each dialog that a menu entry or button opens, once.</summary>
+    Private Shared Sub Act(view As FBugView, issueId As Integer, entry As ToolStripItem, answer As Action(Of Form))
+        Grid(view).ClearSelection()
+        Grid(view).Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("colIssueID").Value) = issueId).Selected = True
+        Dim answered As New HashSet(Of Form)
+        DialogHandler = Sub(form)
+                            If answered.Add(form) Then answer(form)
+                        End Sub
+        entry.PerformClick()
+        Assert.Single(answered)
+    End Sub
+
+    Private Shared Sub Choose(form As Form, combo As String, text As String)
+        Dim box = Part(Of ComboBox)(form, combo)
+        box.SelectedIndex = box.FindStringExact(text)
+        Part(Of Button)(form, "OK_Button").PerformClick()
+    End Sub
+
     <Fact>
-    Public Sub ContextMenuCommentGoesThroughItsDialog()
+    Public Sub ContextMenuAndNotificationButtonsGoThroughTheirDialogs()
         Dim window = Host()
         Try
-            Dim view = Open(window.Item2, "nStatus", "Bestätigt")
-            Dim issueId = Ids(view).First()
-            Grid(view).ClearSelection()
-            Grid(view).Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("colIssueID").Value) = issueId).Selected = True
-            DialogHandler = Sub(form)
-                                If TypeOf form Is FNewComment Then
-                                    Part(Of TextBox)(form, "txtComment").Text = "Aus dem Kontextmenü"
-                                    Part(Of Button)(form, "OK_Button").PerformClick()
-                                End If
-                            End Sub
-            Part(Of ToolStripMenuItem)(view, "tsmiAddComment").PerformClick()
-            Assert.Contains(DbLayer.SelectComments(issueId).Rows.Cast(Of DataRow), Function(r) CStr(r("Comment")) = "Aus dem Kontextmenü")
+            Dim view = Open(window.Item2, "nPriority", "Normal")
+            Dim issue = Function(id As Integer) DbLayer.SelectIssues("IssueId = " & id).Rows(0)
+            Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmiToMileStone"), Sub(f) Choose(f, "cmbMilestone", "Phase 1"))
+            Assert.Equal("Phase 1", issue(8)("MilestoneName"))
+            Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmiAssigneUser"), Sub(f) Choose(f, "cmbUser", "Clara Wolf"))
+            Assert.Equal("clara", issue(8)("AssignedUsername"))
+            Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmoInternenStatusSetzen"), Sub(f) Choose(f, "cmbStatus", "Eingeplant"))
+            Assert.Equal("Eingeplant", issue(8)("StatusIntern"))
+            Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmiAddComment"), Sub(f)
+                                                                               Part(Of TextBox)(f, "txtComment").Text = "Aus dem Kontextmenü"
+                                                                               Part(Of Button)(f, "OK_Button").PerformClick()
+                                                                           End Sub)
+            Assert.Contains(DbLayer.SelectComments(8).Rows.Cast(Of DataRow), Function(r) CStr(r("Comment")) = "Aus dem Kontextmenü")
+
+            Dim notified = Function() DbLayer.SelectNotifications(8).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("NotificationEmail"))).ToList()
+            Act(view, 8, Part(Of ToolStripButton)(view, "tsbAddNotification"), Sub(f) Choose(f, "cmbUser", "Clara Wolf"))
+            Assert.Contains("clara@example.org", notified())
+            Act(view, 8, Part(Of ToolStripButton)(view, "tspDeleteNotification"), Sub(f) Choose(f, "cmbUser", "Clara Wolf"))
+            Assert.DoesNotContain("clara@example.org", notified())
+
+            ' Solved and closed issues leave the list (closed statuses are filtered out) after the refresh.
+            Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmiSolved"), Sub(f) Choose(f, "cmbResolution", "Doppelt"))
+            Assert.Equal({"Gelöst", "Doppelt"}, {issue(8)("StatusName"), issue(8)("ResolutionName")})
+            Act(view, 11, Part(Of ToolStripMenuItem)(view, "tsmiClosed"), Sub(f) Choose(f, "cmbResolution", "Behoben"))
+            Assert.Equal({"Geschlossen", "Behoben"}, {issue(11)("StatusName"), issue(11)("ResolutionName")})
+            Assert.DoesNotContain(8, Ids(view))
+            Assert.DoesNotContain(11, Ids(view))
         Finally
             window.Item1.Dispose()
             For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
