@@ -4,6 +4,8 @@ Namespace Calendar
     Public Class CalendarDayItem
         Public Sub New()
             InitializeComponent()
+            ' The cell's own Day, AppCount and IsSelected are what its template binds to.
+            DataContext = Me
         End Sub
 
         Private m_Appointments As List(Of Appointment)
