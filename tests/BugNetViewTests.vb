@@ -263,10 +263,10 @@ Public Class BugNetViewTests
             ' Solved and closed issues leave the list (closed statuses are filtered out) after the refresh.
             Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmiSolved"), Sub(f) Choose(f, "cmbResolution", "Doppelt"))
             Assert.Equal({"Gelöst", "Doppelt"}, {issue(8)("StatusName"), issue(8)("ResolutionName")})
-            Act(view, 11, Part(Of ToolStripMenuItem)(view, "tsmiClosed"), Sub(f) Choose(f, "cmbResolution", "Behoben"))
-            Assert.Equal({"Geschlossen", "Behoben"}, {issue(11)("StatusName"), issue(11)("ResolutionName")})
+            Act(view, 18, Part(Of ToolStripMenuItem)(view, "tsmiClosed"), Sub(f) Choose(f, "cmbResolution", "Behoben"))
+            Assert.Equal({"Geschlossen", "Behoben"}, {issue(18)("StatusName"), issue(18)("ResolutionName")})
             Assert.DoesNotContain(8, Ids(view))
-            Assert.DoesNotContain(11, Ids(view))
+            Assert.DoesNotContain(18, Ids(view))
         Finally
             window.Item1.Dispose()
             For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
