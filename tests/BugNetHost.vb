@@ -1,4 +1,4 @@
-Imports System.Configuration
+﻿Imports System.Configuration
 
 ''' <summary>
 ''' Starts the BugNet service replacement once, on a free port, and
@@ -48,6 +48,33 @@ Public Module BugNetHost
                 DialogHandler(form)
             Next
         End If
+    End Sub
+
+    ''' <summary>Runs the message loop until the condition holds, ten seconds at most.</summary>
+    Public Sub WaitFor(condition As Func(Of Boolean), Optional what As String = "")
+        Dim until = Date.Now.AddSeconds(10)
+        While Not condition() AndAlso Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Assert.True(condition(), what)
+    End Sub
+
+    ''' <summary>The issue grid of a list window.</summary>
+    Public Function Grid(view As BugNetDLL.FBugView) As DataGridView
+        Return Part(Of DataGridView)(view, "dgvBugNet")
+    End Function
+
+    ''' <summary>The issue ids a list window shows, in order.</summary>
+    Public Function Ids(view As BugNetDLL.FBugView) As List(Of Integer)
+        Return Grid(view).Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells("colIssueID").Value)).OrderBy(Function(i) i).ToList()
+    End Function
+
+    ''' <summary>Selects the one row of the issue, as a click on it does.</summary>
+    Public Sub SelectIssue(view As BugNetDLL.FBugView, issueId As Integer)
+        Grid(view).ClearSelection()
+        Grid(view).Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("colIssueID").Value) = issueId).Selected = True
+        Application.DoEvents()
     End Sub
 
     ''' <summary>A designer control of a form, by its field name.</summary>

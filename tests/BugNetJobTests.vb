@@ -1,4 +1,4 @@
-Imports BugNetDLL
+﻿Imports BugNetDLL
 Imports NPOI.HSSF.UserModel
 
 ''' <summary>The remaining jobs of ucBugNet and its list windows, driven through their own controls.</summary>
@@ -33,29 +33,6 @@ Public Class BugNetJobTests
         Invoke(m_Control, "NodeDblClick", node)
         Return m_Control.OpenForms.Values.Last()
     End Function
-
-    Private Shared Function Grid(view As FBugView) As DataGridView
-        Return Part(Of DataGridView)(view, "dgvBugNet")
-    End Function
-
-    Private Shared Function Ids(view As FBugView) As List(Of Integer)
-        Return Grid(view).Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells("colIssueID").Value)).OrderBy(Function(i) i).ToList()
-    End Function
-
-    Private Shared Sub SelectIssue(view As FBugView, issueId As Integer)
-        Grid(view).ClearSelection()
-        Grid(view).Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("colIssueID").Value) = issueId).Selected = True
-        Application.DoEvents()
-    End Sub
-
-    Private Shared Sub WaitFor(condition As Func(Of Boolean))
-        Dim until = Date.Now.AddSeconds(10)
-        While Not condition() AndAlso Date.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Assert.True(condition())
-    End Sub
 
     <Fact>
     Public Sub SearchBoxFiltersTheListAndImageColumnsSortByName()

@@ -4,16 +4,7 @@
 Public Class BugNetViewTests
     Inherits BugNetTestBase
 
-    Private Shared Sub WaitFor(condition As Func(Of Boolean), Optional what As String = "")
-        Dim until = Date.Now.AddSeconds(10)
-        While Not condition() AndAlso Date.Now < until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Assert.True(condition(), what)
-    End Sub
-
-    ''' <summary>Double-clicks the child of a root node whose text starts with the given label.</summary>
+    ''' <summary>Double-clicks the child of a root node whose value text is the given label.</summary>
     Private Shared Function Open(control As ucBugNet, root As String, label As String) As FBugView
         Dim node = Part(Of TreeView)(control, "trvBugNet").Nodes(root).Nodes.Cast(Of BugNode).First(Function(n) n.ValueText = label)
         Dim before = control.OpenForms.Count
@@ -22,20 +13,12 @@ Public Class BugNetViewTests
         Return control.OpenForms.Values.Last()
     End Function
 
-    Private Shared Function Grid(view As FBugView) As DataGridView
-        Return Part(Of DataGridView)(view, "dgvBugNet")
-    End Function
-
     Private Shared Function TableIds(table As DataTable) As List(Of Integer)
         Return table.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("IssueId"))).OrderBy(Function(i) i).ToList()
     End Function
 
     Private Shared Function Rows(view As FBugView) As List(Of DataRow)
         Return Grid(view).Rows.Cast(Of DataGridViewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView).Row).ToList()
-    End Function
-
-    Private Shared Function Ids(view As FBugView) As List(Of Integer)
-        Return Rows(view).Select(Function(r) CInt(r("IssueId"))).OrderBy(Function(i) i).ToList()
     End Function
 
     Private Shared Function Host() As (Form, ucBugNet)
@@ -159,8 +142,7 @@ Public Class BugNetViewTests
             Assert.Contains(issueId, Ids(list))
             Assert.Contains(issueId, TableIds(DbLayer.SelectListIssues(1, "")))
 
-            Grid(list).ClearSelection()
-            Grid(list).Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("colIssueID").Value) = issueId).Selected = True
+            SelectIssue(list, issueId)
             Part(Of ToolStripMenuItem)(list, "tsmiRemove").PerformClick()
             Assert.DoesNotContain(issueId, Ids(list))
             Assert.DoesNotContain(issueId, TableIds(DbLayer.SelectListIssues(1, "")))
@@ -177,9 +159,7 @@ Public Class BugNetViewTests
         Dim window = Host()
         Try
             Dim view = Open(window.Item2, "nPriority", "Blocker")
-            Grid(view).ClearSelection()
-            Grid(view).Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("colIssueID").Value) = 1).Selected = True
-            Application.DoEvents()
+            SelectIssue(view, 1)
             Dim tabs = Part(Of TabControl)(view, "tcProperties").TabPages.Cast(Of TabPage).Select(Function(t) t.Text).ToList()
             Assert.Contains("Anhänge (2)", tabs)
             Assert.Contains("Mails (1)", tabs)
@@ -220,8 +200,7 @@ Public Class BugNetViewTests
 
     ''' <summary>Selects one issue, then answers each dialog that a menu entry or button opens, once.</summary>
     Private Shared Sub Act(view As FBugView, issueId As Integer, entry As ToolStripItem, answer As Action(Of Form))
-        Grid(view).ClearSelection()
-        Grid(view).Rows.Cast(Of DataGridViewRow).Single(Function(r) CInt(r.Cells("colIssueID").Value) = issueId).Selected = True
+        SelectIssue(view, issueId)
         Dim answered As New HashSet(Of Form)
         DialogHandler = Sub(form)
                             If answered.Add(form) Then answer(form)

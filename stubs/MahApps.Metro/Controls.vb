@@ -21,7 +21,7 @@ Namespace Controls
             New FrameworkPropertyMetadata(Nothing, FrameworkPropertyMetadataOptions.BindsTwoWayByDefault, AddressOf OnValueChanged, AddressOf CoerceValue))
         Public Shared ReadOnly MinimumProperty As DependencyProperty = DependencyProperty.Register("Minimum", GetType(Double), GetType(NumericUpDown), New PropertyMetadata(Double.MinValue))
         Public Shared ReadOnly MaximumProperty As DependencyProperty = DependencyProperty.Register("Maximum", GetType(Double), GetType(NumericUpDown), New PropertyMetadata(Double.MaxValue))
-        Public Shared ReadOnly TextAlignmentProperty As DependencyProperty = DependencyProperty.Register("TextAlignment", GetType(TextAlignment), GetType(NumericUpDown), New PropertyMetadata(TextAlignment.Left))
+        Public Shared ReadOnly TextAlignmentProperty As DependencyProperty = DependencyProperty.Register("TextAlignment", GetType(TextAlignment), GetType(NumericUpDown), New PropertyMetadata(TextAlignment.Left, Sub(d, e) CType(d, NumericUpDown).m_Text.TextAlignment = CType(e.NewValue, TextAlignment)))
         Public Shared ReadOnly ValueChangedEvent As RoutedEvent = EventManager.RegisterRoutedEvent("ValueChanged", RoutingStrategy.Bubble, GetType(RoutedPropertyChangedEventHandler(Of Double?)), GetType(NumericUpDown))
 
         Public Custom Event ValueChanged As RoutedPropertyChangedEventHandler(Of Double?)
@@ -39,16 +39,15 @@ Namespace Controls
         Private ReadOnly m_Text As New TextBox
         Private ReadOnly m_Up As New Button With {.Content = "+"}
         Private ReadOnly m_Down As New Button With {.Content = "-"}
+        Private ReadOnly m_Panel As New DockPanel
 
         Public Sub New()
-            Dim panel As New DockPanel
             DockPanel.SetDock(m_Up, Dock.Right)
             DockPanel.SetDock(m_Down, Dock.Right)
-            panel.Children.Add(m_Up)
-            panel.Children.Add(m_Down)
-            panel.Children.Add(m_Text)
-            AddVisualChild(panel)
-            m_Panel = panel
+            m_Panel.Children.Add(m_Up)
+            m_Panel.Children.Add(m_Down)
+            m_Panel.Children.Add(m_Text)
+            AddVisualChild(m_Panel)
             AddHandler m_Up.Click, Sub() Value = If(Value, 0) + 1
             AddHandler m_Down.Click, Sub() Value = If(Value, 0) - 1
             AddHandler m_Text.LostFocus, Sub()
@@ -56,8 +55,6 @@ Namespace Controls
                                              If Double.TryParse(m_Text.Text, typed) Then Value = typed Else m_Text.Text = CStr(Value)
                                          End Sub
         End Sub
-
-        Private ReadOnly m_Panel As DockPanel
 
         Protected Overrides ReadOnly Property VisualChildrenCount As Integer
             Get
@@ -112,7 +109,6 @@ Namespace Controls
             End Get
             Set(value As TextAlignment)
                 SetValue(TextAlignmentProperty, value)
-                m_Text.TextAlignment = value
             End Set
         End Property
 
