@@ -26,6 +26,10 @@ Public Module BugNetHost
         ' No windows or expanded nodes from an earlier run (AddinSave saves the settings).
         Settings("LastOpenForms") = ""
         Settings("LastExpandetNodes") = ""
+        ' DbLayer starts a DoNothing call on each proxy and disposes it at the next call; such a call
+        ' can hold one of the (default two) connections until its timeout, so the service point is
+        ' given more before its first request.
+        System.Net.ServicePointManager.DefaultConnectionLimit = 100
         m_Server = New BugNetService.Program(port, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BugNetData.xml"))
         Dim thread As New Threading.Thread(AddressOf m_Server.Run) With {.IsBackground = True}
         thread.Start()

@@ -88,14 +88,28 @@ Public Class BugNetViewTests
         Return CStr(GetType(FBugView).GetMethod("GetFilter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(view, Nothing))
     End Function
 
+    ''' <summary>Runs posted callbacks on the thread that made it, when that thread pumps its messages.</summary>
+    Private Class ThreadContext
+        Inherits Threading.SynchronizationContext
+        Private ReadOnly m_Control As New Control
+
+        Public Sub New()
+            m_Control.CreateControl()
+        End Sub
+
+        Public Overrides Sub Post(d As Threading.SendOrPostCallback, state As Object)
+            m_Control.BeginInvoke(d, state)
+        End Sub
+    End Class
+
     <Fact>
     Public Sub FilterBoxesAndDateRangeReloadAStatusList()
         ' As under Application.Run, the window posts its reloads to the UI thread's context, which
-        ' DoEvents runs; the proxy's background calls then wait for the pump, so they must not use
-        ' up the connections to the service.
+        ' DoEvents runs. Mono's WindowsFormsSynchronizationContext posts to the thread that first
+        ' used it, and xunit may run this test on another, so the context here posts to this thread.
         Dim context = Threading.SynchronizationContext.Current
-        System.Net.ServicePointManager.DefaultConnectionLimit = 100
-        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        WindowsFormsSynchronizationContext.AutoInstall = False
+        Threading.SynchronizationContext.SetSynchronizationContext(New ThreadContext())
         Dim window = Host()
         Try
             Dim view = Open(window.Item2, "nStatus", "Neu")
@@ -118,6 +132,7 @@ Public Class BugNetViewTests
             Assert.Equal(TableIds(DbLayer.SelectIssues("StatusName = 'Neu' AND ProjectName <> 'Beta' AND DateCreated >= #11/01/2026#")), Ids(view))
         Finally
             Threading.SynchronizationContext.SetSynchronizationContext(context)
+            WindowsFormsSynchronizationContext.AutoInstall = True
             window.Item1.Dispose()
             For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
                 f.Close()
