@@ -49,6 +49,30 @@ Public Class CheckBoxComboBoxTests
     End Sub
 
     <Fact>
+    Public Sub ABoxClosedAfterItsListWasOpenedLeavesTheNextBoxWorking()
+        ' As when a list window whose filter list was open is closed and another one's is opened:
+        ' no message may fail on the way (Mono ends a program on such an error).
+        Dim errors As New List(Of Exception)
+        Dim handler As Threading.ThreadExceptionEventHandler = Sub(s, e) errors.Add(e.Exception)
+        AddHandler Application.ThreadException, handler
+        Try
+            For i As Integer = 1 To 2
+                Using form As New Form
+                    Dim box As New TORTERIO.CheckBoxComboBox.CheckBoxComboBox
+                    form.Controls.Add(box)
+                    form.Show()
+                    box.ShowDropDown()
+                    Pump()
+                End Using
+                Pump()
+            Next
+        Finally
+            RemoveHandler Application.ThreadException, handler
+        End Try
+        Assert.Empty(errors)
+    End Sub
+
+    <Fact>
     Public Sub BoundToStringsTickingByClickChangesItems()
         Using form As New Form
             Dim box As New TORTERIO.CheckBoxComboBox.CheckBoxComboBox

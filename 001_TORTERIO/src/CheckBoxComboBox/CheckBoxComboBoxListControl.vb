@@ -16,9 +16,10 @@ Namespace CheckBoxComboBox
         End Sub
 
         Protected Overrides Sub WndProc(ByRef m As Message)
-            ' Parent must be a Popup. When ProcessResizing returns True, the message counts as
-            ' handled and the base handler is skipped.
-            If TryCast(Parent, Popup).ProcessResizing(m) Then Exit Sub
+            ' Parent is the Popup. When ProcessResizing returns True, the message counts as
+            ' handled and the base handler is skipped. Mono also sends messages while the control
+            ' is being disposed, with no parent; they go to the base handler.
+            If TryCast(Parent, Popup)?.ProcessResizing(m) Then Exit Sub
             MyBase.WndProc(m)
         End Sub
     End Class
@@ -48,7 +49,7 @@ Namespace CheckBoxComboBox
 
         Protected Overrides Sub WndProc(ByRef m As Message)
             ' The list sits inside the container, so the Popup is two levels up.
-            If TryCast(Parent.Parent, Popup).ProcessResizing(m) Then Exit Sub
+            If TryCast(Parent?.Parent, Popup)?.ProcessResizing(m) Then Exit Sub
             MyBase.WndProc(m)
         End Sub
 
