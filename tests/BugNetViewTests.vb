@@ -13,6 +13,14 @@ Public Class BugNetViewTests
         Return control.OpenForms.Values.Last()
     End Function
 
+    ''' <summary>Closes the host window and every list window it opened.</summary>
+    Private Shared Sub Close(window As (Form, ucBugNet))
+        window.Item1.Dispose()
+        For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
+            f.Close()
+        Next
+    End Sub
+
     Private Shared Function TableIds(table As DataTable) As List(Of Integer)
         Return table.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("IssueId"))).OrderBy(Function(i) i).ToList()
     End Function
@@ -72,10 +80,7 @@ Public Class BugNetViewTests
             Assert.Equal(1, list.ListId)
             Assert.True(list.IsUserdefineList)
         Finally
-            second.Item1.Dispose()
-            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
-                f.Close()
-            Next
+            Close(second)
             settings("LastOpenForms") = ""
         End Try
     End Sub
@@ -133,10 +138,7 @@ Public Class BugNetViewTests
         Finally
             Threading.SynchronizationContext.SetSynchronizationContext(context)
             WindowsFormsSynchronizationContext.AutoInstall = True
-            window.Item1.Dispose()
-            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
-                f.Close()
-            Next
+            Close(window)
         End Try
     End Sub
 
@@ -162,10 +164,7 @@ Public Class BugNetViewTests
             Assert.DoesNotContain(issueId, Ids(list))
             Assert.DoesNotContain(issueId, TableIds(DbLayer.SelectListIssues(1, "")))
         Finally
-            window.Item1.Dispose()
-            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
-                f.Close()
-            Next
+            Close(window)
         End Try
     End Sub
 
@@ -182,10 +181,7 @@ Public Class BugNetViewTests
             Assert.True(Part(Of DataGridView)(view, "dgvComments").Rows.Count >= 2)
             Assert.Contains(Part(Of DataGridView)(view, "dgvComments").Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("colComCommand").Value).Contains("großen Dateien"))
         Finally
-            window.Item1.Dispose()
-            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
-                f.Close()
-            Next
+            Close(window)
         End Try
     End Sub
 
@@ -206,10 +202,7 @@ Public Class BugNetViewTests
             Assert.Equal(321, title.Width)
             Assert.Equal(savedOrder(0), order()(0))
         Finally
-            window.Item1.Dispose()
-            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
-                f.Close()
-            Next
+            Close(window)
         End Try
     End Sub
 
@@ -262,10 +255,7 @@ Public Class BugNetViewTests
             Assert.DoesNotContain(8, Ids(view))
             Assert.DoesNotContain(18, Ids(view))
         Finally
-            window.Item1.Dispose()
-            For Each f In Application.OpenForms.OfType(Of FBugView).ToList()
-                f.Close()
-            Next
+            Close(window)
         End Try
     End Sub
 End Class
