@@ -49,6 +49,30 @@ Public Class DataGridToolsTests
     End Sub
 
     <Fact>
+    Public Sub SearchWorksOnAColumnNameWithASpaceAndOnBrackets()
+        Using form As New Form
+            Dim grid As New DataGridView
+            Dim box As New DataGridFilterBox With {.FilterDelay = 50}
+            form.Controls.AddRange({grid, box})
+            form.Show()
+            Dim table = Waren()
+            table.Columns.Add("Artikel Nr", GetType(String))
+            table.Rows(0)("Artikel Nr") = "A-1"
+            table.Rows(1)("Artikel Nr") = "[B]-2"
+            box.Datagrid = grid
+            grid.DataSource = table
+            Dim completed = 0
+            AddHandler box.FilterCompleted, Sub(s, e) completed += 1
+            box.SetFiltertext = "A-1"
+            WaitFor(Function() completed > 0)
+            Assert.Equal({"Apfel"}, table.DefaultView.Cast(Of DataRowView).Select(Function(r) CStr(r("Name"))).ToArray())
+            box.SetFiltertext = "[B"
+            WaitFor(Function() completed > 1)
+            Assert.Equal({"Birne"}, table.DefaultView.Cast(Of DataRowView).Select(Function(r) CStr(r("Name"))).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub AdvancedGridFilterAndSortJoinTheTypedFilter()
         Using form As New Form
             Dim grid As New ADGV.AdvancedDataGridView

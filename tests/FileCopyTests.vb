@@ -36,6 +36,9 @@ Public Class FileCopyTests
         Directory.CreateDirectory(Path.Combine(source, "ein_sehr_langer_ordnername"))
         File.WriteAllText(Path.Combine(source, "ein_sehr_langer_ordnername", "a.txt"), "Inhalt A")
         File.WriteAllText(Path.Combine(source, "b.txt"), "Inhalt B")
+        ' A sibling whose name starts like the renamed folder keeps its name.
+        Directory.CreateDirectory(Path.Combine(source, "ein_sehr_langer_ordnername2"))
+        File.WriteAllText(Path.Combine(source, "ein_sehr_langer_ordnername2", "c"), "Inhalt C")
 
         Dim copy As New ExtendedFileCopy With {.PathLength = Path.Combine(target, "ein_sehr_langer_ordnername", "a.txt").Length}
         Assert.False(copy.CheckFolderStructure(source, target))
@@ -61,8 +64,9 @@ Public Class FileCopyTests
         copy.CopyStructur()
         WaitFor(Function() finished.HasValue)
         Assert.False(finished.Value)
-        Assert.Equal(4, copied.Count)
+        Assert.Equal(6, copied.Count)
         Assert.Equal("Inhalt A", File.ReadAllText(Path.Combine(target, "kurz", "a.txt")))
+        Assert.Equal("Inhalt C", File.ReadAllText(Path.Combine(target, "ein_sehr_langer_ordnername2", "c")))
         Assert.Equal("Inhalt B", File.ReadAllText(Path.Combine(target, "b.txt")))
     End Sub
 

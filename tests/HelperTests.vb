@@ -81,6 +81,14 @@ Public Class HelperTests
         dict.Add("a", "1")
         dict("b") = "2"
         Assert.True(dict.ContainsKey("b"))
+        Dim pairs As New List(Of String)
+        For Each pair As KeyValuePair(Of String, String) In dict
+            pairs.Add(pair.Key & "=" & pair.Value)
+        Next
+        Assert.Equal({"a=1", "b=2"}, pairs)
+        Dim copied(2) As KeyValuePair(Of String, String)
+        dict.CopyTo(copied, 1)
+        Assert.Equal("b", copied(2).Key)
         Dim formatter As New BinaryFormatter
         Using ms As New MemoryStream
             formatter.Serialize(ms, dict)
@@ -120,6 +128,11 @@ Public Class HelperTests
         Assert.Equal(4, corners.Length)
         Assert.Contains(corners, Function(p) p.X = 10 AndAlso p.Y = 20)
         Assert.True(New TORTERIOPoint(1, 2) = New TORTERIOPoint(1, 2))
+        Dim vector As New TORTERIOVector With {.X = 1, .Y = 2, .Z = 3}
+        vector.Add(New TORTERIOVector With {.X = 10, .Y = 20, .Z = 30})
+        vector.Subtract(New TORTERIOVector With {.X = 1, .Y = 1, .Z = 1})
+        vector.Multiply(New TORTERIOVector With {.X = 2, .Y = 3, .Z = -1})
+        Assert.Equal({20.0, 63.0, -32.0}, {vector.X, vector.Y, vector.Z})
     End Sub
 
     <Fact>
@@ -133,6 +146,12 @@ Public Class HelperTests
         Assert.Equal(Color.FromArgb(255, 0, 0).ToArgb(), colors.Last().ToArgb())
         Dim cold = TORTERIOColor.GetHeatColor(0, 0, 10), hot = TORTERIOColor.GetHeatColor(10, 0, 10)
         Assert.True(cold.G > cold.R AndAlso hot.R > hot.G)
+        Assert.Equal({0, 0, 50}, TORTERIOColor.RGBToHSB(Color.FromArgb(128, 128, 128)).Select(Function(v) CInt(Math.Floor(v))).ToArray())
+        Assert.Equal({0, 80, 39}, TORTERIOColor.RGBToHSB(Color.FromArgb(100, 20, 20)).Select(Function(v) CInt(Math.Floor(v))).ToArray())
+        Dim three = {Color.Green, Color.Yellow, Color.Red}.ToList()
+        Assert.Equal(Color.Green, TORTERIOColor.GetColorFromDistance(100, 100, 200, three))
+        Assert.Equal(Color.Yellow, TORTERIOColor.GetColorFromDistance(150, 100, 200, three))
+        Assert.Equal(Color.Red, TORTERIOColor.GetColorFromDistance(200, 100, 200, three))
     End Sub
 
     <Fact>
@@ -204,23 +223,44 @@ Public Class HelperTests
     <Fact>
     Public Sub LogHandlerWritesThroughLog4netAndRaisesLog()
         Dim messages As New List(Of String)
-        Dim handler As LogHandler.LogEventHandler = Sub(level, action, src, msg, title, ex) messages.Add(msg)
+        Dim raised As New List(Of Tuple(Of LogHandler.LogLevel, Exception))
+        Dim handler As LogHandler.LogEventHandler = Sub(level, action, src, msg, title, ex)
+                                                        messages.Add(msg)
+                                                        raised.Add(Tuple.Create(level, ex))
+                                                    End Sub
         AddHandler LogHandler.Log, handler
         Dim memory As New log4net.Appender.MemoryAppender
         DirectCast(log4net.LogManager.GetRepository(), log4net.Repository.Hierarchy.Hierarchy).Root.AddAppender(memory)
+        Dim failure As New IOException("Platte")
+        Dim closeBox As EventHandler = Sub(s, e) Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList().ForEach(Sub(f) f.Close())
+        AddHandler Application.Idle, closeBox
         Try
             LogHandler.LogWarn(GetType(HelperTests), "Platte fast voll")
-            Assert.Equal({"Platte fast voll"}, messages)
+            LogHandler.ShowInfo(GetType(HelperTests), "Gesichert")
+            LogHandler.LogDebug(GetType(HelperTests), "Lesefehler", failure)
+            Assert.Equal({"Platte fast voll", "Gesichert", "Lesefehler"}, messages)
             Assert.Contains(memory.GetEvents(), Function(e) e.RenderedMessage = "Platte fast voll")
+            Assert.Equal(New LogHandler.LogLevel() {LogHandler.LogLevel.Warning, LogHandler.LogLevel.Info, LogHandler.LogLevel.Debug}, raised.Select(Function(r) r.Item1).ToArray())
+            Assert.Same(failure, raised(2).Item2)
         Finally
+            RemoveHandler Application.Idle, closeBox
             RemoveHandler LogHandler.Log, handler
         End Try
 
+        ' Written lines are in the file at once, also those that reach a TORTERIOTraceListener through Trace.
         Dim traceFile = Path.Combine(NewTempFolder(), "trace.log")
         TORTERIOTrace.InitListener(traceFile)
         TORTERIOTrace.WriteLine("Spur 1")
-        TORTERIOTrace.InitListener(Path.Combine(Path.GetDirectoryName(traceFile), "next.log"))
-        Assert.Contains("Spur 1", File.ReadAllText(traceFile))
+        Dim listener As New TORTERIOTraceListener
+        Diagnostics.Trace.Listeners.Add(listener)
+        Try
+            Diagnostics.Trace.WriteLine("Spur 2")
+        Finally
+            Diagnostics.Trace.Listeners.Remove(listener)
+        End Try
+        Using reader As New FileStream(traceFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+            Assert.Equal("Spur 1" & Environment.NewLine & "Spur 2" & Environment.NewLine, New StreamReader(reader).ReadToEnd())
+        End Using
     End Sub
 
     <Fact>
@@ -228,6 +268,7 @@ Public Class HelperTests
         Assert.True(M_Utilities.CheckString("a1"))
         Assert.False(M_Utilities.CheckString("a"))
         Assert.False(M_Utilities.CheckString("ab cd"))
+        Assert.False(M_Utilities.CheckString("_abc"))
         Assert.Equal(12.5, M_Utilities.MyVal("Preis 12.5 EUR"))
         Assert.Equal(7, M_Utilities.MyVal("a 3 b 7", 1))
         Assert.Equal(0, M_Utilities.MyVal("keine Zahl"))
@@ -243,6 +284,9 @@ Public Class HelperTests
         Assert.Equal("jahr", pa.FileExtLess)
         Assert.Equal(".gz", pa.LastExtension)
         Assert.Equal("C:\Daten\Berichte\", pa.Path)
+        Assert.Equal("jahr.tar.gz", pa.File)
+        pa.PathAFile = "D:\Archiv\alt.txt"
+        Assert.Equal("alt.txt", pa.File)
     End Sub
 
     <Fact>
@@ -255,7 +299,8 @@ Public Class HelperTests
         Assert.True(FileUtility.FolderReadAccess(dir))
         Assert.True(FileUtility.FolderReadWriteAccess(dir))
         Assert.False(FileUtility.FolderReadWriteAccess(Path.Combine(dir, "fehlt")))
-        Assert.Equal(";;;;;;;", FileUtility.GetFileInfo(Path.Combine(dir, "a.txt")))
+        ' Perceived type, owner and kind come from the file; it carries no date taken, artists or album.
+        Assert.Equal(";Text;" & Environment.UserName & ";Dokument;;;;", FileUtility.GetFileInfo(Path.Combine(dir, "a.txt")))
         Assert.Equal("", FileUtility.GetFileInfo(Path.Combine(dir, "b.txt")))
     End Sub
 

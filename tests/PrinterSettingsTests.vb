@@ -12,14 +12,16 @@ Public Class PrinterSettingsTests
         Dim settings As New PrinterSettings With {.PrinterName = "PDF"}
         Assert.True(settings.IsValid)
         Using form As New Form
-            Dim panel As New ucPrinterSettings
+            ' Assigned before the panel is shown, as the example does.
+            Dim panel As New ucPrinterSettings With {.PrinterSettings = settings}
             form.Controls.Add(panel)
             form.Show()
-            panel.PrinterSettings = settings
             Dim changes = 0
             AddHandler panel.PrinterSettingsChanged, Sub(s, e) changes += 1
 
             Assert.Equal("PDF", Find(Of ComboBox)(panel, "cmbPrinter").SelectedItem)
+            ' The panel opens at the printer's own resolution (300 dpi for the PDF printer).
+            Assert.Equal("Custom (300 dpi)", Find(Of ComboBox)(panel, "cmbQuality").Text)
             Dim paper = Find(Of ComboBox)(panel, "cmbPaper")
             ' Mono lists most CUPS paper sizes with Kind Custom: they are told apart by name here.
             Assert.Contains(paper.Items.Cast(Of PaperSize), Function(p) p.PaperName = "A4")

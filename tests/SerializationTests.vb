@@ -34,6 +34,16 @@ Public Class SerializationTests
     End Sub
 
     <Fact>
+    Public Sub UmlautsAmpersandsAndQuotesReadBackUnchanged()
+        Dim person = Sample()
+        person.Name = "Müller & Söhne ""Eilt"""
+        person.Home.City = "Köln, Größe"
+        Dim back = SerializerFacade.Deserialize(Of Person)(SerializerFacade.SerializeBasic(person).ToString())
+        Assert.Equal("Müller & Söhne ""Eilt""", back.Name)
+        Assert.Equal("Köln, Größe", back.Home.City)
+    End Sub
+
+    <Fact>
     Public Sub SerializeWithAttributeInformationWritesAttributeNames()
         Dim xml = SerializerFacade.SerializeWithAttributeInformation(Sample()).ToString()
         Assert.Contains("Name=""Anna""", xml)

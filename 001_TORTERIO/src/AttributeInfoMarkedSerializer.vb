@@ -38,7 +38,7 @@ Public Class AttributeInfoMarkedSerializer
             stringStream.Append(attributeName)
             stringStream.Append("="c)
             stringStream.Append(""""c)
-            stringStream.Append(value)
+            stringStream.Append(Security.SecurityElement.Escape(Convert.ToString(value)))
             stringStream.Append(""""c)
             stringStream.Append(" "c)
         End If

@@ -194,17 +194,17 @@ Public Class DataGridFilterBox
                     If col.DataType.FullName = GetType(String).FullName Then
                         If CompareLike Then
                             ' Single quotes are doubled to stay inside the RowFilter string
-                            ' literal.
-                            strFilter &= col.ColumnName & " Like '*" & Filter.Replace("'", "''") & "*' OR "
+                            ' literal, brackets are escaped as [[] and []] for Like.
+                            strFilter &= "[" & col.ColumnName & "] Like '*" & System.Text.RegularExpressions.Regex.Replace(Filter.Replace("'", "''"), "[\[\]]", "[$0]") & "*' OR "
                         Else
-                            strFilter &= col.ColumnName & "='" & Filter.Replace("'", "''") & "' OR "
+                            strFilter &= "[" & col.ColumnName & "]='" & Filter.Replace("'", "''") & "' OR "
                         End If
                     ElseIf IsNumeric(Filter) AndAlso Not col.DataType Is GetType(Date) Then
                         ' A comma becomes the decimal point and outer points are trimmed: "3,5"
                         ' gives "3.5". Only text left with exactly one point is compared.
                         Dim sZahl As String = Filter.Replace(",", ".").TrimEnd(".").TrimStart(".")
                         If CharCount(sZahl, ".") = 1 Then
-                            strFilter &= col.ColumnName & "=" & sZahl & " OR "
+                            strFilter &= "[" & col.ColumnName & "]=" & sZahl & " OR "
                         End If
                     End If
                 End If

@@ -167,10 +167,9 @@ Public Class ExtendedFileCopy
     Public Sub RenamePath(ByVal source As String, ByVal destination As String, Optional ByVal checkPath As Boolean = False)
         Try
             For Each strukturElement As StrukturElement In m_Elements
-                ' Plain substring replacement, so renaming a folder also changes the paths below
-                ' it. For example, "D:\Ziel\Alt\a.txt" becomes "D:\Ziel\Neu\a.txt" when
-                ' "D:\Ziel\Alt" is renamed to "D:\Ziel\Neu".
-                strukturElement.NewPath = strukturElement.NewPath.Replace(source, destination)
+                ' Only the renamed path and the paths below it change. For example, "D:\Ziel\Alt\a.txt"
+                ' becomes "D:\Ziel\Neu\a.txt" when "D:\Ziel\Alt" is renamed to "D:\Ziel\Neu".
+                If strukturElement.NewPath = source OrElse strukturElement.NewPath.StartsWith(source & IO.Path.DirectorySeparatorChar) Then strukturElement.NewPath = destination & strukturElement.NewPath.Substring(source.Length)
 
                 If strukturElement.IsDirectory Then
                     If IO.Directory.Exists(source) Then IO.Directory.Move(source, destination)

@@ -113,7 +113,7 @@ Public Class LogHandler
 
         Dim log = LogManager.GetLogger(src)
         log.Info(Msg)
-        RaiseEvent Log(LogLevel.Warning, LogAction.Show, src, Msg, Title, Nothing)
+        RaiseEvent Log(LogLevel.Info, LogAction.Show, src, Msg, Title, Nothing)
         MsgBox(Msg, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, Title)
 
     End Sub
@@ -132,7 +132,7 @@ Public Class LogHandler
         Else
             log.Debug(Msg)
         End If
-        RaiseEvent Log(LogLevel.Info, LogAction.Log, src, Msg, String.Empty, Nothing)
+        RaiseEvent Log(LogLevel.Debug, LogAction.Log, src, Msg, String.Empty, ex)
 
     End Sub
 

@@ -77,8 +77,7 @@ Public Class TORTERIOColor
         End If
 
         For h = start(0) To stop1(0) Step colorStep
-            ' Saturation and brightness come from RGBToHSB, which always reports 100, so every
-            ' colour is fully saturated at full brightness.
+            ' Saturation and brightness come from the start colour, so every colour keeps them.
             Dim hsbColor As Color = HSBtoRGB(CInt(h), CInt(start(1)), CInt(start(2)))
             colorList.Add(hsbColor)
         Next
@@ -95,10 +94,11 @@ Public Class TORTERIOColor
     ''' <remarks></remarks>
     Public Shared Function RGBToHSB(color As Color) As Single()
 
-        ' Only the hue, from 0 to below 360, is taken from the colour.
+        ' Hue from 0 to below 360; saturation and brightness from 0 to 100, as HSBtoRGB takes them.
         Dim h As Single = color.GetHue()
-        Dim s As Single = 100
-        Dim b As Single = 100
+        Dim max As Single = Math.Max(color.R, Math.Max(color.G, color.B))
+        Dim s As Single = If(max = 0, 0, (max - Math.Min(color.R, Math.Min(color.G, color.B))) / max * 100)
+        Dim b As Single = max / 255 * 100
 
         Return New Single() {h, s, b}
 
@@ -182,11 +182,11 @@ Public Class TORTERIOColor
 
     Public Shared Function GetColorFromDistance(dist As Double, minDist As Double, maxDist As Double, colors As List(Of Color)) As Color
 
-        ' dist is measured from zero, not from minDist. The index is
-        ' dist*(count-1)/(maxDist-minDist), floored and capped at the last colour. Example:
-        ' 121 colours, a range of 0 to 200 and dist 50 give index 30. A dist of 0 gives the
-        ' first colour. A negative dist or an empty list gives an index below 0 and throws.
-        Dim config As Double = (maxDist - minDist) / dist
+        ' dist is measured from minDist. The index is
+        ' (dist-minDist)*(count-1)/(maxDist-minDist), floored and capped at the last colour. Example:
+        ' 121 colours, a range of 0 to 200 and dist 50 give index 30. A dist of minDist gives the
+        ' first colour. A dist below minDist or an empty list gives an index below 0 and throws.
+        Dim config As Double = (maxDist - minDist) / (dist - minDist)
         Dim configDouble As Double = (colors.Count - 1) / config
 
         Dim configFinal As Double = Math.Floor(configDouble)

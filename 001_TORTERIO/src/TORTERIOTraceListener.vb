@@ -12,10 +12,11 @@ Public Class TORTERIOTraceListener
     End Sub
 
     Public Overrides Sub Write(message As String)
-
+        TORTERIOTrace.Write(message)
     End Sub
 
     Public Overrides Sub WriteLine(message As String)
+        TORTERIOTrace.WriteLine(message)
     End Sub
 End Class
 
@@ -38,13 +39,25 @@ Public Class TORTERIOTrace
     End Sub
 
     ''' <summary>
-    ''' This does nothing until InitListener has been called.
+    ''' This does nothing until InitListener has been called. Each line is flushed to the file.
     ''' </summary>
     Public Shared Sub WriteLine(message As String)
 
         If Not pListener Is Nothing Then
 
             pListener.WriteLine(message)
+            pListener.Flush()
+
+        End If
+
+    End Sub
+
+    Public Shared Sub Write(message As String)
+
+        If Not pListener Is Nothing Then
+
+            pListener.Write(message)
+            pListener.Flush()
 
         End If
 

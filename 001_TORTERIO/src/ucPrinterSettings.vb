@@ -38,9 +38,10 @@ Public Class ucPrinterSettings
         For Each PrinterName As String In System.Drawing.Printing.PrinterSettings.InstalledPrinters
             cmbPrinter.Items.Add(PrinterName)
         Next
-        ' A PrinterSettings assigned before Load met an empty list, so the printer is selected
-        ' again now that the names are present.
+        ' A PrinterSettings assigned before Load met an empty list, so the printer and its
+        ' settings are selected again now that the names are present.
         SetCurrentPrinter()
+        If Not IsNothing(m_PrinterSettings) Then LoadSettingsFromSettings()
     End Sub
 
     Private Sub SetCurrentPrinter()
@@ -88,7 +89,13 @@ Public Class ucPrinterSettings
                 Exit For
             End If
         Next
-        cmbQuality.SelectedItem = m_PrinterSettings.DefaultPageSettings.PrinterResolution
+        For Each item In cmbQuality.Items
+            Dim resolution = m_PrinterSettings.DefaultPageSettings.PrinterResolution
+            If item.kind = resolution.Kind AndAlso item.dpiX = resolution.X AndAlso item.dpiY = resolution.Y Then
+                cmbQuality.SelectedItem = item
+                Exit For
+            End If
+        Next
         ' Both radio buttons follow the printer's colour capability, not
         ' DefaultPageSettings.Color.
         optMono.Checked = Not m_PrinterSettings.SupportsColor

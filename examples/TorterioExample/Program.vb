@@ -23,11 +23,12 @@ Public Module Program
         categories.DisplayMemberSingleItem = "Name"
         categories.DisplayMember = "NameConcatenated"
         categories.ValueMember = "Selected"
-        ' Only the ticked categories are shown; with none ticked, all are.
+        ' Only the ticked categories are shown; with none ticked, all are. The filter box combines
+        ' this manual filter with its search text.
         AddHandler categories.CheckBoxCheckedChanged,
             Sub()
                 Dim ticked = categories.CheckBoxItems.Where(Function(i) i.Checked).Select(Function(i) "'" & CStr(i.ComboBoxItem.Name) & "'").ToList()
-                table.DefaultView.RowFilter = If(ticked.Count = 0, "", "Kategorie IN (" & String.Join(",", ticked) & ")")
+                filter.ManualFilter = If(ticked.Count = 0, "", "Kategorie IN (" & String.Join(",", ticked) & ")")
             End Sub
 
         Dim buttons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 36}
@@ -46,6 +47,8 @@ Public Module Program
 
         window.Controls.AddRange({grid, filter, categories, buttons})
         filter.Datagrid = grid
+        ' Ctrl+Shift over the grid opens its function panel (Drucken/Schließen).
+        Tools.DataGridViewServiceProvider.Register(grid)
         Application.Run(window)
     End Sub
 End Module

@@ -176,7 +176,7 @@ Public Class SimpleSerialization
         stringStream.Append(attributeName)
         stringStream.Append("="c)
         stringStream.Append(""""c)
-        stringStream.Append(value)
+        stringStream.Append(Security.SecurityElement.Escape(Convert.ToString(value)))
         stringStream.Append(""""c)
         stringStream.Append(" "c)
         If infoEx.IsLastBasicTypeAttribute Then

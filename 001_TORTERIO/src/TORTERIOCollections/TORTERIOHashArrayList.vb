@@ -111,12 +111,12 @@ Public Class TORTERIOStringDictonary : Implements ISerializable, IDeserializatio
 #Region "Implementation of ICollection"
 
     Public Sub CopyTo(array As Array, index As Integer) Implements ICollection.CopyTo
-        Throw New NotImplementedException
+        CType(m_Dict, ICollection).CopyTo(array, index)
     End Sub
 
 
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Throw New NotImplementedException()
+        Return m_Dict.GetEnumerator()
     End Function
 
     Public ReadOnly Property SyncRoot As Object Implements ICollection.SyncRoot

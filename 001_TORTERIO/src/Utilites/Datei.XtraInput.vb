@@ -6,7 +6,7 @@ Public Class M_Utilities
     ''' cd" fail.
     ''' </summary>
     Public Shared Function CheckString(Str As String) As Boolean
-        Dim ptrn = "([a-zA-z])([a-zA-Z0-9_]{1,50})"
+        Dim ptrn = "([a-zA-Z])([a-zA-Z0-9_]{1,50})"
         If Str Is Nothing OrElse Str.Length = 0 Then Return False
         Try
             Dim regx = New System.Text.RegularExpressions.Regex(ptrn, System.Text.RegularExpressions.RegexOptions.Singleline)
@@ -251,10 +251,10 @@ Public Class PathAnalyser
             If Not pExtensions Is Nothing AndAlso pExtensions.Length > 0 Then
                 Dim sb As String = ""
                 For i = 0 To pExtensions.Length - 1
-                    sb &= pExtensions(i) &
-                        "."
+                    sb &= pExtensions(i)
                 Next
-                Return sb.Substring(0, sb.Length - 2)
+                ' The extensions keep their dots; the first one is left to File.
+                Return sb.Substring(1)
             Else
                 Return Nothing
             End If
@@ -334,12 +334,10 @@ Public Class PathAnalyser
                 ReDim pDirs(sc.Count - 1)
                 sc.CopyTo(pDirs, 0)
             End If
-            If pFile Is Nothing Then
-                pFile = pPathAFile.Substring(pPathAFile.LastIndexOf("\") + 1, pPathAFile.Length - (pPathAFile.LastIndexOf("\") + 1))
-                ' The file name runs from after the last "\" up to the first dot. Without a dot
-                ' Substring throws, and the catch logs it.
-                pFile = pFile.Substring(0, pFile.IndexOf("."))
-            End If
+            pFile = pPathAFile.Substring(pPathAFile.LastIndexOf("\") + 1, pPathAFile.Length - (pPathAFile.LastIndexOf("\") + 1))
+            ' The file name runs from after the last "\" up to the first dot. Without a dot
+            ' Substring throws, and the catch logs it.
+            pFile = pFile.Substring(0, pFile.IndexOf("."))
 
             mtc = regExt.Match(pPathAFile)
             If mtc.Success Then

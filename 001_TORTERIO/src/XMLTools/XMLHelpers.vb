@@ -97,13 +97,12 @@ End Class
 Public Class XmlHelpers
     ''' <summary>
     ''' Builds an element tree and returns its root, or Nothing when the fragment has no elements.
-    ''' ASCII encoding turns non-ASCII characters into "?".
     ''' </summary>
     Public Shared Function GetElements(XmlFragement As String) As XmlElement
         Dim list As New XmlElements()
 
 
-        Dim enc As Byte() = System.Text.Encoding.ASCII.GetBytes(XmlFragement)
+        Dim enc As Byte() = System.Text.Encoding.UTF8.GetBytes(XmlFragement)
         Dim ms As New MemoryStream(enc)
 
         Dim reader As XmlReader
