@@ -85,16 +85,22 @@ Public Class BugNetJobTests
     Public Sub ColumnConfigurationChangesTheGridAndIsStored()
         Try
             Dim view = Open("nStatus", "In Arbeit")
+            Dim tenth = Grid(view).Columns.Cast(Of DataGridViewColumn).Single(Function(c) c.DisplayIndex = 10).Name
             Using config As New FColumnConfig(view)
                 config.Show()
                 Application.DoEvents()
-                Dim rows = Part(Of DataGridView)(config, "dgvColumns").Rows.Cast(Of DataGridViewRow)
-                Dim title = rows.Single(Function(r) CStr(r.Cells("colSpaltenName").Value) = "colTitle")
-                title.Cells("colWidth").Value = 333
+                Dim columns = Part(Of DataGridView)(config, "dgvColumns")
+                Dim rows = columns.Rows.Cast(Of DataGridViewRow)
+                ' The width is typed into the cell's own NumericUpDown editor.
+                columns.CurrentCell = rows.Single(Function(r) CStr(r.Cells("colSpaltenName").Value) = "colTitle").Cells("colWidth")
+                Assert.True(columns.BeginEdit(True))
+                CType(columns.EditingControl, NumericUpDown).Value = 333
+                Assert.True(columns.EndEdit())
                 rows.Single(Function(r) CStr(r.Cells("colSpaltenName").Value) = "colCategory").Cells("colVisible").Value = False
                 Part(Of Button)(config, "OK_Button").PerformClick()
             End Using
             Assert.Equal(333, Grid(view).Columns("colTitle").Width)
+            Assert.Equal(10, Grid(view).Columns(tenth).DisplayIndex)
             Assert.False(Grid(view).Columns("colCategory").Visible)
             Dim stored = DbLayer.SelectColumnView("anna")
             Assert.Equal(333, CInt(stored.Select("ColumnName = 'colTitle'")(0)("Width")))

@@ -18,8 +18,9 @@ Public Class BugNetServiceTests
 
     <Fact>
     Public Sub WrongPasswordIsRefusedAndShownAsError()
+        ' Another user's password does not do for anna.
         Dim settings = BugNetHost.Settings()
-        settings("Password") = "falsch"
+        settings("Password") = "bernd123"
         Try
             DbLayer.InsertNewComment("anna", 20, "<p>abgelehnt</p>")
         Finally
@@ -89,6 +90,10 @@ Public Class BugNetServiceTests
         Assert.True(expected.Count < all.Rows.Count)
         Assert.Equal(expected, Ids(filtered))
         Assert.Equal(0, DbLayer.SelectIssues("IssueId = -1").Rows.Count)
+        ' Issues without a milestone are found as "Unassigned", as the filter boxes name them.
+        Dim none = DbLayer.SelectIssues("MilestoneName = 'Unassigned'")
+        Assert.NotEmpty(none.Rows)
+        Assert.Equal(all.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("MilestoneName")) = "").Select(Function(r) CInt(r("IssueId"))).ToList(), Ids(none))
     End Sub
 
     <Fact>
@@ -106,8 +111,8 @@ Public Class BugNetServiceTests
 
     <Fact>
     Public Sub CommentMailNotificationColumnViewAndListFilterRoundTrips()
-        DbLayer.InsertNewComment("bernd", 13, "<p>Neu</p>")
-        Assert.Contains(DbLayer.SelectComments(13).Rows.Cast(Of DataRow), Function(r) CStr(r("Comment")) = "<p>Neu</p>" AndAlso CStr(r("FullUserName")) = "Bernd Huber")
+        DbLayer.InsertNewComment("anna", 13, "<p>Neu</p>")
+        Assert.Contains(DbLayer.SelectComments(13).Rows.Cast(Of DataRow), Function(r) CStr(r("Comment")) = "<p>Neu</p>" AndAlso CStr(r("FullUserName")) = "Anna Berger")
 
         Dim mail = Text.Encoding.UTF8.GetBytes("Subject: Test" & vbCrLf & vbCrLf & "Inhalt")
         DbLayer.InsertMail("anna", 13, New Date(2026, 12, 14, 9, 0, 0), mail, "Test")
@@ -121,9 +126,15 @@ Public Class BugNetServiceTests
         DbLayer.DeleteNotification("clara", 13)
         Assert.Equal(0, DbLayer.SelectNotifications(13).Rows.Count)
 
-        DbLayer.InsertColumnView("clara", "colTitle", 250, True, "2")
-        DbLayer.InsertColumnView("clara", "colId", 40, False, "1")
-        DbLayer.InsertColumnView("clara", "colTitle", 300, True, "2")
+        Dim settings = BugNetHost.Settings()
+        settings("Password") = "clara123"
+        Try
+            DbLayer.InsertColumnView("clara", "colTitle", 250, True, "2")
+            DbLayer.InsertColumnView("clara", "colId", 40, False, "1")
+            DbLayer.InsertColumnView("clara", "colTitle", 300, True, "2")
+        Finally
+            settings("Password") = "anna123"
+        End Try
         Dim view = DbLayer.SelectColumnView("clara")
         Assert.Equal({"colId", "colTitle"}, view.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("ColumnName"))).ToArray())
         Assert.Equal(300, CInt(view.Rows(1)("Width")))

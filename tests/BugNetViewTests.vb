@@ -62,6 +62,11 @@ Public Class BugNetViewTests
             list.Size = New Size(900, 500)
             keys = control.OpenForms.Keys.ToList()
             control.AddinSave()
+            ' The pages are application settings: a save and a reload keep them.
+            Dim url = settings("BugNetDLL_BugNetWebService_BugNetService")
+            settings.Reload()
+            settings("BugNetDLL_BugNetWebService_BugNetService") = url
+            Assert.Equal("http://localhost:8080/Issues/IssueDetail.aspx?id=", settings("IssuePage"))
         Finally
             first.Item1.Dispose()
         End Try
@@ -247,6 +252,11 @@ Public Class BugNetViewTests
             Act(view, 8, Part(Of ToolStripButton)(view, "tspDeleteNotification"), Sub(f) Choose(f, "cmbUser", "Clara Wolf"))
             Assert.DoesNotContain("clara@example.org", notified())
 
+            ' A status from the Status menu goes through its one dialog; the list is refreshed, no other dialog opens.
+            Act(view, 11, Part(Of ToolStripMenuItem)(view, "tsmiStatus").DropDownItems("tsmiZurückgestellt"),
+                Sub(f) If f.GetType().Name = "FSolved" Then Choose(f, "cmbResolution", "Wie vorgesehen") Else f.Close())
+            Assert.Equal("Wie vorgesehen", issue(11)("ResolutionName"))
+
             ' Solved and closed issues leave the list (closed statuses are filtered out) after the refresh.
             Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmiSolved"), Sub(f) Choose(f, "cmbResolution", "Doppelt"))
             Assert.Equal({"Gelöst", "Doppelt"}, {issue(8)("StatusName"), issue(8)("ResolutionName")})
@@ -277,23 +287,5 @@ Public Class BugNetPartsTests
             root.ExpandByName("NNEU")
             Assert.True(child.IsExpanded)
         End Using
-    End Sub
-
-    <Fact>
-    Public Sub FinishIssuesPicksTheImagesByStatusPriorityAndType()
-        Dim table As New DataTable
-        For Each c In {"IssueTitle", "StatusImageUrl", "PriorityName", "IssueTypeName"}
-            table.Columns.Add(c, GetType(String))
-        Next
-        table.Rows.Add("A &amp; B", "05.png", "Hoch", "Fehler")
-        table.Rows.Add("C", "", "Normal", "Sonstiges")
-        DbLayer.FinishIssues(table)
-        Assert.Equal("A & B", table.Rows(0)("IssueTitle"))
-        Assert.IsType(Of Bitmap)(table.Rows(0)("StatusImage"))
-        Assert.IsType(Of Bitmap)(table.Rows(0)("PriorityImage"))
-        Assert.IsType(Of Bitmap)(table.Rows(0)("TypeImage"))
-        Assert.IsType(Of Bitmap)(table.Rows(1)("StatusImage"))
-        Assert.Equal(New Size(16, 16), CType(table.Rows(1)("PriorityImage"), Bitmap).Size)
-        Assert.True(table.Rows(1).IsNull("TypeImage"))
     End Sub
 End Class

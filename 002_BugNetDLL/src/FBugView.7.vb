@@ -308,7 +308,6 @@ Partial Public Class FBugView
             Dim fSolved As New FSolved(dic, DirectCast(sender, ToolStripMenuItem).Tag)
             If fSolved.ShowDialog = DialogResult.OK Then
                 'Refresh
-                tsmiAssigneUser_Click(Nothing, Nothing)
                 RefreshView()
             End If
         Catch ex As Exception

@@ -99,8 +99,8 @@ Public Class FColumnConfig
                         dr("DisplayName") = oneColumn.HeaderText
                         dr("Breite") = oneColumn.Width
                         dr("Sichtbar") = oneColumn.Visible
-                        'Reihenfolge aus der Buglist holen -> wenn > 10 dann noch eine 9 voranstellen
-                        dr("Order") = If(oneColumn.DisplayIndex > 10, "9" & oneColumn.DisplayIndex, oneColumn.DisplayIndex)
+                        'Reihenfolge aus der Buglist holen -> ab 10 noch eine 9 voranstellen
+                        dr("Order") = If(oneColumn.DisplayIndex >= 10, "9" & oneColumn.DisplayIndex, oneColumn.DisplayIndex)
                         DT.Rows.Add(dr)
                     End If
                 Next

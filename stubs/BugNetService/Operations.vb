@@ -85,9 +85,12 @@ Public Class Operations
         Return If(found.Length = 0, CStr(userName), CStr(found(0)("DisplayName")))
     End Function
 
-    ''' <summary>Reading is open; every change needs the password of a known user.</summary>
-    Private Sub CheckPassword(password As String)
-        If Rows("Users", "Password = " & Quote(password)).Length = 0 Then Throw New UnauthorizedAccessException("Anmeldung fehlgeschlagen.")
+    ''' <summary>
+    ''' Reading is open; a change needs the password of the user it is made as, as TestLogin checks. Where
+    ''' the request names another user (notifications, group members), the password of a known user.
+    ''' </summary>
+    Private Sub CheckPassword(password As String, Optional userName As String = Nothing)
+        If Rows("Users", "Password = " & Quote(password) & If(userName Is Nothing, "", " AND UserName = " & Quote(userName))).Length = 0 Then Throw New UnauthorizedAccessException("Anmeldung fehlgeschlagen.")
     End Sub
 
     Private Function IsClosed(issue As DataRow) As Boolean
@@ -150,7 +153,19 @@ Public Class Operations
     Private Shared Function Filtered(view As DataTable, filtertext As String) As DataTable
         Dim filter = If(String.IsNullOrEmpty(filtertext), "", TORTERIO.Crypto.AESCrypto.DecryptByPassword(filtertext, FilterPassword, FilterSalt))
         If String.IsNullOrWhiteSpace(filter) Then Return view
-        Dim result = New DataView(view, filter, "", DataViewRowState.CurrentRows).ToTable("Issues")
+        ' The client's filter boxes name a missing milestone, category or assignee "Unassigned", so
+        ' the filter reads them so; the rows go back as they are.
+        Dim named = view.Copy()
+        For Each row As DataRow In named.Rows
+            For Each c In {"MilestoneName", "CategoryName", "AssignedUsername"}
+                row(c) = Unassigned(CStr(row(c)))
+            Next
+        Next
+        Dim ids = New DataView(named, filter, "", DataViewRowState.CurrentRows).ToTable().Rows.Cast(Of DataRow).Select(Function(r) CInt(r("IssueId"))).ToList()
+        Dim result = view.Clone()
+        For Each row In view.Rows.Cast(Of DataRow).Where(Function(r) ids.Contains(CInt(r("IssueId"))))
+            result.ImportRow(row)
+        Next
         Return result
     End Function
 
@@ -437,13 +452,13 @@ Public Class Operations
 
 #Region "Insert"
     Public Function InsertList(username As String, name As String, isFilterList As Boolean, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, username)
         T("Lists").Rows.Add(NextId("Lists", "Id"), name, username, isFilterList)
         Return True
     End Function
 
     Public Function InsertListIssue(issueId As Integer, listId As Integer, userName As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         If Rows("ListIssues", "ListId = " & listId & " AND IssueId = " & issueId).Length > 0 Then Return False
         T("ListIssues").Rows.Add(listId, issueId)
         Return True
@@ -451,7 +466,7 @@ Public Class Operations
 
     ''' <summary>Replaces the list's stored filter.</summary>
     Public Function InsertListFilter(listId As Integer, status As String, project As String, milestone As String, category As String, priority As String, assigned As String, [type] As String, searchText As String, userName As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         For Each old In Rows("ListFilters", "ListId = " & listId)
             old.Delete()
         Next
@@ -460,26 +475,26 @@ Public Class Operations
     End Function
 
     Public Function InsertMail(userName As String, IssueId As Integer, create As Date, mail As Byte(), MailHeader As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         T("Mails").Rows.Add(NextId("Mails", "Id"), IssueId, create, userName, MailHeader, mail)
         Return True
     End Function
 
     Public Function InsertNewComment(userName As String, issueId As Integer, comment As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         IssueRow(issueId)
         T("Comments").Rows.Add(NextId("Comments", "CommentId"), issueId, userName, comment, Now)
         Return True
     End Function
 
     Public Function InsertNewGroup(group As String, userName As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         T("Groups").Rows.Add(NextId("Groups", "GroupId"), group)
         Return True
     End Function
 
     Public Function InsertNewIssueHistory(issueId As Integer, createdUserName As String, fieldChanged As String, oldValue As String, newValue As String, userName As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         T("History").Rows.Add(NextId("History", "HistoryId"), issueId, createdUserName, fieldChanged, oldValue, newValue, Now)
         Return True
     End Function
@@ -493,7 +508,7 @@ Public Class Operations
 
     ''' <summary>Replaces the user's setting of that column.</summary>
     Public Function InsertColumnView(userName As String, columnName As String, width As Integer, visible As Boolean, order As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         For Each old In Rows("ColumnViews", "UserName = " & Quote(userName) & " AND ColumnName = " & Quote(columnName))
             old.Delete()
         Next
@@ -502,13 +517,13 @@ Public Class Operations
     End Function
 
     Public Function InsertInternStatus(status As String, userName As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         T("InternStatus").Rows.Add(NextId("InternStatus", "Id"), status)
         Return True
     End Function
 
     Public Function InsertNewIssue(title As String, status As Integer, assignedTo As String, description As String, projectId As Integer, creator As String, username As String, password As String, attachmentXML As Byte(), attachmentJPG As Byte(), category As Integer) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, username)
         Dim id = NextId("Issues", "IssueId")
         T("Issues").Rows.Add(id, projectId, title, description, status, DBNull.Value, DBNull.Value, If(category = 0, DBNull.Value, CObj(category)), DBNull.Value, DBNull.Value, assignedTo, creator, Now, Now, username)
         If attachmentXML IsNot Nothing Then T("Attachments").Rows.Add(NextId("Attachments", "IssueAttachmentId"), id, "Anhang.xml", attachmentXML.Length, "", creator, Now)
@@ -519,33 +534,33 @@ Public Class Operations
 
 #Region "Update"
     Public Function UpdateStatus(issueId As Integer, status As String, userName As String, oldValue As String, password As String) As Object
-        CheckPassword(password)
+        CheckPassword(password, userName)
         Return Touch(issueId, "StatusId", IdOf("Status", "StatusId", "StatusName", status), userName)
     End Function
 
     Public Function UpdateResolution(issueId As Integer, resolution As String, userName As String, oldValue As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         Return Touch(issueId, "ResolutionId", IdOf("Resolutions", "ResolutionId", "ResolutionName", resolution), userName)
     End Function
 
     Public Function UpdateMileStone(issueId As Integer, mileStoneName As String, userName As String, oldValue As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         Dim found = Rows("Milestones", "ProjectId = " & CInt(IssueRow(issueId)("ProjectId")) & " AND MilestoneName = " & Quote(mileStoneName))
         Return Touch(issueId, "MilestoneId", If(found.Length = 0, DBNull.Value, found(0)("MilestoneId")), userName)
     End Function
 
     Public Function UpdateAssigned(issueId As Integer, AssignedUserName As String, userName As String, oldValue As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         Return Touch(issueId, "AssignedUserName", AssignedUserName, userName)
     End Function
 
     Public Function UpdateIssueStatusIntern(IssueId As Integer, statusId As Integer, userName As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         Return Touch(IssueId, "StatusInternId", statusId, userName)
     End Function
 
     Public Function UpdateListName(listId As Integer, name As String, isFilterList As Boolean, userName As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         For Each list In Rows("Lists", "Id = " & listId)
             list("Name") = name
             list("IsFilterList") = isFilterList
@@ -560,7 +575,7 @@ Public Class Operations
     End Function
 
     Public Function UpdateGroupLists(groupId As Integer, listId As Integer, userName As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         If Rows("GroupLists", "GroupId = " & groupId & " AND ListId = " & listId).Length = 0 Then T("GroupLists").Rows.Add(groupId, listId)
         Return True
     End Function
@@ -568,7 +583,7 @@ Public Class Operations
 
 #Region "Delete"
     Public Function DeleteList(username As String, id As Integer, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, username)
         For Each row In Rows("Lists", "Id = " & id).Concat(Rows("ListIssues", "ListId = " & id)).Concat(Rows("ListFilters", "ListId = " & id))
             row.Delete()
         Next
@@ -576,7 +591,7 @@ Public Class Operations
     End Function
 
     Public Function DeleteListIssue(issueId As Integer, listId As Integer, userName As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         For Each row In Rows("ListIssues", "ListId = " & listId & " AND IssueId = " & issueId)
             row.Delete()
         Next
@@ -584,7 +599,7 @@ Public Class Operations
     End Function
 
     Public Function DeleteMail(id As Integer, userName As String, password As String) As Boolean
-        CheckPassword(password)
+        CheckPassword(password, userName)
         For Each row In Rows("Mails", "Id = " & id)
             row.Delete()
         Next

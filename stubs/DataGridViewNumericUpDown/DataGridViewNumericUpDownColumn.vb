@@ -47,8 +47,10 @@ Namespace DataGridViewNumericUpDownElements
         End Property
 
         Public Overrides Sub InitializeEditingControl(rowIndex As Integer, initialFormattedValue As Object, dataGridViewCellStyle As DataGridViewCellStyle)
-            MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            ' Mono's text box cell would put its own TextBox in place of this cell's editor.
+            If Type.GetType("Mono.Runtime") Is Nothing Then MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
             Dim editor = CType(DataGridView.EditingControl, NumericUpDown)
+            CType(editor, IDataGridViewEditingControl).ApplyCellStyleToEditingControl(dataGridViewCellStyle)
             editor.Maximum = Maximum
             Dim value As Decimal
             Decimal.TryParse(CStr(If(initialFormattedValue, "")), value)

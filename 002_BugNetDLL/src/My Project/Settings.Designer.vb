@@ -102,40 +102,31 @@ Namespace My
             End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8080/Issues/IssueDetail.aspx?id=")>  _
-        Public Property IssuePage() As String
+        Public ReadOnly Property IssuePage() As String
             Get
                 Return CType(Me("IssuePage"),String)
             End Get
-            Set
-                Me("IssuePage") = value
-            End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8080/Issues/CreateIssue.aspx?pid=")>  _
-        Public Property NewIssuePage() As String
+        Public ReadOnly Property NewIssuePage() As String
             Get
                 Return CType(Me("NewIssuePage"),String)
             End Get
-            Set
-                Me("NewIssuePage") = value
-            End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(),  _
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8080/Attachments/")>  _
-        Public Property AttachmentPage() As String
+        Public ReadOnly Property AttachmentPage() As String
             Get
                 Return CType(Me("AttachmentPage"),String)
             End Get
-            Set
-                Me("AttachmentPage") = value
-            End Set
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
