@@ -89,8 +89,8 @@ Public Class ucPrinterSettings
                 Exit For
             End If
         Next
+        Dim resolution = m_PrinterSettings.DefaultPageSettings.PrinterResolution
         For Each item In cmbQuality.Items
-            Dim resolution = m_PrinterSettings.DefaultPageSettings.PrinterResolution
             If item.kind = resolution.Kind AndAlso item.dpiX = resolution.X AndAlso item.dpiY = resolution.Y Then
                 cmbQuality.SelectedItem = item
                 Exit For
