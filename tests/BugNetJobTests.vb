@@ -96,6 +96,14 @@ Public Class BugNetJobTests
                 Assert.True(columns.BeginEdit(True))
                 CType(columns.EditingControl, NumericUpDown).Value = 333
                 Assert.True(columns.EndEdit())
+                ' A width typed straight into a cell, as the grid gets the keys, replaces the old one.
+                columns.CurrentCell = rows.Single(Function(r) CStr(r.Cells("colSpaltenName").Value) = "colMileStone").Cells("colWidth")
+                Dim press = GetType(Control).GetMethod("ProcessKeyEventArgs", Flags)
+                For Each key In "260"
+                    press.Invoke(columns, {Message.Create(columns.Handle, &H100, New IntPtr(AscW(key)), IntPtr.Zero)})
+                    press.Invoke(columns, {Message.Create(columns.Handle, &H102, New IntPtr(AscW(key)), IntPtr.Zero)})
+                Next
+                Assert.True(columns.EndEdit())
                 rows.Single(Function(r) CStr(r.Cells("colSpaltenName").Value) = "colCategory").Cells("colVisible").Value = False
                 Part(Of Button)(config, "OK_Button").PerformClick()
             End Using
@@ -104,6 +112,7 @@ Public Class BugNetJobTests
             Assert.False(Grid(view).Columns("colCategory").Visible)
             Dim stored = DbLayer.SelectColumnView("anna")
             Assert.Equal(333, CInt(stored.Select("ColumnName = 'colTitle'")(0)("Width")))
+            Assert.Equal(260, CInt(stored.Select("ColumnName = 'colMileStone'")(0)("Width")))
         Finally
             CloseWindows()
         End Try

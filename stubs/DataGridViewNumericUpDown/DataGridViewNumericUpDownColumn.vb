@@ -76,10 +76,11 @@ Namespace DataGridViewNumericUpDownElements
 
         Public Property EditingControlFormattedValue As Object Implements IDataGridViewEditingControl.EditingControlFormattedValue
             Get
-                Return Value.ToString()
+                Return Text
             End Get
             Set(value As Object)
-                Me.Text = CStr(value)
+                ' Setting the same text again would drop the selection that PrepareEditingControlForEdit made.
+                If CStr(value) <> Text Then Me.Text = CStr(value)
             End Set
         End Property
 
