@@ -168,6 +168,19 @@ Public Class BugNetJobTests
             Assert.Equal(0, DbLayer.SelectMails(issueId).Select("Id = " & CInt(mail("Id"))).Length)
             Assert.Equal(0, mails.Rows.Count)
             Messages.Clear()
+
+            ' Without Outlook the dropped data itself holds the mail: its file name and contents.
+            view.OutlookApp = Nothing
+            Dim descriptor(4 + 592 - 1) As Byte
+            descriptor(0) = 1
+            Text.Encoding.Unicode.GetBytes("Angebot.msg").CopyTo(descriptor, 4 + 72)
+            data = New DataObject("FileGroupDescriptor", New IO.MemoryStream())
+            data.SetData("FileGroupDescriptorW", New IO.MemoryStream(descriptor))
+            data.SetData("FileContents", New IO.MemoryStream(Text.Encoding.UTF8.GetBytes("Subject: Angebot")))
+            Invoke(view, "dgvMails_DragDrop", mails, New DragEventArgs(data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+            Dim offer = DbLayer.SelectMails(issueId).Rows.Cast(Of DataRow).Single(Function(r) CStr(r("MailHeader")) = "Angebot")
+            Assert.Equal(1, mails.Rows.Count)
+            DbLayer.DeleteMail(CInt(offer("Id")))
         Finally
             Outlook.Application.MailFolder = Nothing
             CloseWindows()

@@ -17,7 +17,7 @@ Public Class BugNetTreeTests
             Dim nodes = Tree(control).Nodes
             Dim texts = Function(key As String) nodes(key).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToList()
             For Each row As DataRow In DbLayer.SelectStatusCount().Rows
-                Assert.Contains(row("StatusName") & "  " & row("Offen") & " (" & row("Anzahl") & ")", texts("nStatus"))
+                Assert.Contains(row("StatusName") & " " & row("Offen") & " (" & row("Anzahl") & ")", texts("nStatus"))
             Next
             Assert.NotEmpty(texts("nPriority"))
             Assert.NotEmpty(texts("nTyp"))
@@ -25,6 +25,33 @@ Public Class BugNetTreeTests
             Assert.Equal(3, nodes("nBenutzer").Nodes.Count)
             Dim neu = nodes("nStatus").Nodes.Cast(Of TreeNode).First(Function(n) n.Text.StartsWith("Neu"))
             Assert.Contains(neu.Nodes.Cast(Of TreeNode), Function(n) n.Text.StartsWith("Alpha "))
+
+            ' A new count replaces only the old one at the end, also when the label holds the same number.
+            Dim node As New BugNode("Stufe 2", "nStufe", "2")
+            node.Count = "3"
+            Assert.Equal("Stufe 2 3", node.Text)
+            node.Count = ""
+            node.Count = "4"
+            Assert.Equal("Stufe 2 4", node.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OptionsTellTheHostWhetherBugNetStaysVisible()
+        Using window As New Form, control As New ucBugNet With {.Dock = DockStyle.Fill}
+            window.Controls.Add(control)
+            window.Show()
+            Application.DoEvents()
+            Dim shown As New List(Of Boolean)
+            AddHandler control.OptionsClosed, Sub(calendarVisible, bugNetVisible) shown.Add(bugNetVisible)
+            For Each onlyCalendar In {False, True}
+                DialogHandler = Sub(form)
+                                    Part(Of CheckBox)(form, "cbOnlyKalendar").Checked = onlyCalendar
+                                    Part(Of Button)(form, "OK_Button").PerformClick()
+                                End Sub
+                GetType(ucBugNet).GetMethod("tsddbOptions_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, {Nothing, EventArgs.Empty})
+            Next
+            Assert.Equal({True, False}, shown)
         End Using
     End Sub
 

@@ -74,6 +74,24 @@ Public Class CameraTests
     End Sub
 
     <Fact>
+    Public Sub TakenPhotoStaysReleasesLaterFramesAndIsConfirmedWithoutADevice()
+        Using camera As New Multimedia.Camera.Camera
+            Dim invoke = Sub(name As String, args As Object()) GetType(Multimedia.Camera.Camera).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(camera, args)
+            Dim confirmed = False
+            AddHandler camera.OnOk, Sub(s, e) confirmed = True
+            invoke("FrameCapturedSync", {Nothing, New MFFrameCapturedEventArgs(New Bitmap(4, 2))})
+            Dim photo = camera.Photo
+            invoke("cmdTakePhoto_Click", {Nothing, EventArgs.Empty})
+            Dim late As New Bitmap(4, 2)
+            invoke("FrameCapturedSync", {Nothing, New MFFrameCapturedEventArgs(late)})
+            Assert.Same(photo, camera.Photo)
+            Assert.Throws(Of ArgumentException)(Function() late.Width)
+            invoke("cmdOK_Click", {Nothing, EventArgs.Empty})
+            Assert.True(confirmed)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FrameSizeDecodesAndThePreferredFormatIsTheLargestOfTheFirstFormatPresent()
         Dim size = CType(GetType(MFDevice).GetMethod("DecodeFrameSize", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Device(), {&H500000002D0L}), Integer())
         Assert.Equal({1280, 720}, size)

@@ -45,6 +45,11 @@ Public Class DataGridToolsTests
             WaitFor(Function() completed > before)
             Assert.Equal(1, view.Count)
             Assert.Equal("Birne", view(0)("Name"))
+
+            before = completed
+            box.SetFiltertext = "3"
+            WaitFor(Function() completed > before)
+            Assert.Equal({"Apfelsaft"}, view.Cast(Of DataRowView).Select(Function(r) CStr(r("Name"))).ToArray())
         End Using
     End Sub
 
@@ -81,11 +86,19 @@ Public Class DataGridToolsTests
             form.Controls.Add(box)
             form.Show()
             box.Datagrid = grid
-            grid.DataSource = Waren()
+            Dim table = Waren()
+            table.Columns.Add("Herkunft", GetType(String))
+            grid.DataSource = table
             Dim view = CType(grid.DataSource, DataTable).DefaultView
             grid.FilterString = "Preis > 2"
             grid.SortString = "Preis DESC"
             Assert.Equal({"Apfelsaft", "Birne"}, view.Cast(Of DataRowView).Select(Function(r) CStr(r("Name"))).ToArray())
+            ' The search over both text columns holds together with the grid's filter.
+            Dim completed = 0
+            AddHandler box.FilterCompleted, Sub(s, e) completed += 1
+            box.SetFiltertext = "apfel"
+            WaitFor(Function() completed > 0)
+            Assert.Equal({"Apfelsaft"}, view.Cast(Of DataRowView).Select(Function(r) CStr(r("Name"))).ToArray())
         End Using
     End Sub
 End Class

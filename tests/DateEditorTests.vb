@@ -55,6 +55,11 @@ Public Class DateEditorTests
         Assert.Equal("24.12.2026", editor.EditValue(grid, grid, "05.03.2026"))
         Assert.Equal(New Date(2026, 3, 5), shown.Value)
         Assert.Equal(New Date(2026, 12, 24), CType(editor.EditValue(grid, grid, New Date?(New Date(2026, 1, 1))), Date?).Value)
+        ' Text in the property's own format is read in that format.
+        editor.CurrentDateFormat = "MM.dd.yyyy"
+        Assert.Equal("12.24.2026", editor.EditValue(grid, grid, "03.05.2026"))
+        Assert.Equal(New Date(2026, 3, 5), shown.Value)
+        editor.CurrentDateFormat = Nothing
 
         grid.Pick = Sub(control)
                         shown = control.DateValue

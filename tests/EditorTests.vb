@@ -16,6 +16,10 @@ Public Class EditorTests
             form.Show()
             Dim tree = editor.Controls.Find("trvValues", True).OfType(Of TreeView).Single()
             Assert.Equal({False, True, False}, tree.Nodes.Cast(Of TreeNode).Select(Function(n) n.Checked).ToArray())
+            ' A click on the name of the ticked item leaves it ticked and chosen.
+            GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                Invoke(tree, {New TreeNodeMouseClickEventArgs(tree.Nodes(1), MouseButtons.Left, 1, 40, 5)})
+            Assert.Equal("beta", editor.SelectedItems)
             ClickCheckBox(tree, tree.Nodes(2))
             ClickCheckBox(tree, tree.Nodes(1))
             Assert.Equal("gamma", editor.SelectedItems)

@@ -7,13 +7,16 @@ Public Class FileCopyTests
     Private ReadOnly m_Context As Threading.SynchronizationContext = Threading.SynchronizationContext.Current
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        WindowsFormsSynchronizationContext.AutoInstall = True
         Threading.SynchronizationContext.SetSynchronizationContext(m_Context)
     End Sub
 
     Public Sub New()
         ' Without a context the copy reports progress and its end from the thread pool, whichever
-        ' window an earlier test left behind on this thread.
+        ' window an earlier test left behind on this thread. A window made in the test would install
+        ' Mono's Windows Forms context again, whose posts go to the thread that first used it.
         Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+        WindowsFormsSynchronizationContext.AutoInstall = False
     End Sub
 
     Private Shared Function NewTempFolder() As String

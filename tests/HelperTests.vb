@@ -24,6 +24,7 @@ Public Class HelperTests
         Assert.Equal("Kunde", root.Name)
         Assert.Equal(2, root.ChildElements.Count)
         Assert.Equal("Adresse", root.ChildElements.Item(1).Name)
+        Assert.Equal("Kunde", XmlHelpers.GetElements("<?xml version=""1.0"" encoding=""utf-16""?><Kunde Name=""Jürgen"" />").Name)
         Assert.Equal("<root><Adresse Ort=""Ulm"" /></root>", XmlHelpers.GetElementString("/Kunde/Adresse[2]", "<Kunde><Adresse Ort=""Bonn"" /><Adresse Ort=""Ulm"" /></Kunde>"))
         Dim ds = XmlHelpers.ToDataSet("<Liste><Zeile Wert=""1"" Name=""a"" /><Zeile Wert=""2"" Name=""b"" /></Liste>")
         Assert.Equal(2, ds.Tables(0).Rows.Count)
@@ -114,7 +115,26 @@ Public Class HelperTests
             Dim back = DirectCast(formatter.Deserialize(ms), FastSerializeableNameValueCollection)
             Assert.Equal("20", back.ToNameValueCollection()("y"))
         End Using
+
+        ' A stored NameValueCollection read back as TORTERIONameValueCollection keeps every value.
+        nvc.Add("x", "11")
+        nvc.Add("leer", Nothing)
+        Using ms As New MemoryStream
+            formatter.Serialize(ms, nvc)
+            ms.Position = 0
+            formatter.Binder = New NameValueBinder
+            Dim back = DirectCast(formatter.Deserialize(ms), TORTERIONameValueCollection)
+            Assert.Equal({"10", "11"}, back.GetValues("x"))
+            Assert.Equal({"x", "y", "leer"}, back.AllKeys)
+        End Using
     End Sub
+
+    Private Class NameValueBinder
+        Inherits Runtime.Serialization.SerializationBinder
+        Public Overrides Function BindToType(assemblyName As String, typeName As String) As Type
+            Return If(typeName = GetType(Specialized.NameValueCollection).FullName, GetType(TORTERIONameValueCollection), Nothing)
+        End Function
+    End Class
 
     <Fact>
     Public Sub GeometryEdgesAndCorners()
@@ -185,30 +205,35 @@ Public Class HelperTests
         Dim received As New Text.StringBuilder
         Dim server = Threading.Tasks.Task.Run(
             Sub()
-                Using client = listener.AcceptTcpClient(), stream = client.GetStream(),
-                      reader As New StreamReader(stream), writer As New StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
-                    writer.WriteLine("220 bereit")
-                    Dim inData = False
-                    Do
-                        Dim line = reader.ReadLine()
-                        If line Is Nothing Then Exit Do
-                        received.AppendLine(line)
-                        If inData Then
-                            If line = "." Then inData = False : writer.WriteLine("250 angenommen")
-                        ElseIf line = "DATA" Then
-                            inData = True : writer.WriteLine("354 weiter")
-                        ElseIf line = "QUIT" Then
-                            writer.WriteLine("221 tschuess") : Exit Do
-                        Else
-                            writer.WriteLine("250 ok")
-                        End If
-                    Loop
-                End Using
+                For session = 1 To 2
+                    Using client = listener.AcceptTcpClient(), stream = client.GetStream(),
+                          reader As New StreamReader(stream), writer As New StreamWriter(stream) With {.AutoFlush = True, .NewLine = vbCrLf}
+                        writer.WriteLine("220 bereit")
+                        Dim inData = False
+                        Do
+                            Dim line = reader.ReadLine()
+                            If line Is Nothing Then Exit Do
+                            received.AppendLine(line)
+                            If inData Then
+                                If line = "." Then inData = False : writer.WriteLine("250 angenommen")
+                            ElseIf line = "DATA" Then
+                                inData = True : writer.WriteLine("354 weiter")
+                            ElseIf line = "QUIT" Then
+                                writer.WriteLine("221 tschuess") : Exit Do
+                            Else
+                                writer.WriteLine("250 ok")
+                            End If
+                        Loop
+                    End Using
+                Next
             End Sub)
         Dim smtp As New NET.POP3.SMTPClient("127.0.0.1", "", "", CShort(port))
         Assert.True(smtp.Connect())
         Dim mail As New NET.POP3.EMail With {.From = "anna@example.org", .To = "bert@example.org;carl@example.org", .Subject = "Hallo", .Body = "Der Text der Nachricht"}
         Assert.Equal(1, smtp.SendMail(mail))
+        Assert.True(smtp.Quit())
+        ' A client that has quit connects again.
+        Assert.True(smtp.Connect())
         Assert.True(smtp.Quit())
         server.Wait(5000)
         listener.Stop()
@@ -287,6 +312,8 @@ Public Class HelperTests
         Assert.Equal("jahr.tar.gz", pa.File)
         pa.PathAFile = "D:\Archiv\alt.txt"
         Assert.Equal("alt.txt", pa.File)
+        pa.PathAFile = "E:\neu.doc"
+        Assert.Null(pa.Path)
     End Sub
 
     <Fact>

@@ -11,6 +11,9 @@ Public Class PrinterSettingsTests
     Public Sub PanelShowsAndChangesTheInstalledPrinter()
         Dim settings As New PrinterSettings With {.PrinterName = "PDF"}
         Assert.True(settings.IsValid)
+        ' The PDF printer's own 300 dpi; once another document was printed, Mono's default is a
+        ' resolution the printer doesn't list.
+        settings.DefaultPageSettings.PrinterResolution = settings.PrinterResolutions.Cast(Of PrinterResolution).Single(Function(r) r.X = 300)
         Using form As New Form
             ' Assigned before the panel is shown, as the example does.
             Dim panel As New ucPrinterSettings With {.PrinterSettings = settings}
@@ -20,7 +23,7 @@ Public Class PrinterSettingsTests
             AddHandler panel.PrinterSettingsChanged, Sub(s, e) changes += 1
 
             Assert.Equal("PDF", Find(Of ComboBox)(panel, "cmbPrinter").SelectedItem)
-            ' The panel opens at the printer's own resolution (300 dpi for the PDF printer).
+            ' The panel opens at the settings' resolution.
             Assert.Equal("Custom (300 dpi)", Find(Of ComboBox)(panel, "cmbQuality").Text)
             Dim paper = Find(Of ComboBox)(panel, "cmbPaper")
             ' Mono lists most CUPS paper sizes with Kind Custom: they are told apart by name here.

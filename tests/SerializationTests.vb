@@ -14,6 +14,20 @@ Public Class SerializationTests
         Public Property Friends As List(Of Address)
     End Class
 
+    Public Class Counter
+        Public Property Reading As ULong
+        Public WriteOnly Property Note As String
+            Set(value As String)
+            End Set
+        End Property
+    End Class
+
+    Public Class Folder
+        Public Property Home As Address
+        Public Property Friends As List(Of Address)
+        Public Property Places As IEnumerable(Of Address)
+    End Class
+
     Private Shared Function Sample() As Person
         Return New Person With {.Name = "Anna", .Age = 42, .Born = New Date(1984, 5, 17),
             .Home = New Address With {.City = "Bonn", .Zip = 53111},
@@ -41,6 +55,19 @@ Public Class SerializationTests
         Dim back = SerializerFacade.Deserialize(Of Person)(SerializerFacade.SerializeBasic(person).ToString())
         Assert.Equal("Müller & Söhne ""Eilt""", back.Name)
         Assert.Equal("Köln, Größe", back.Home.City)
+    End Sub
+
+    <Fact>
+    Public Sub LargeNumbersNestedObjectsAndListsOfEveryKindReadBack()
+        Dim counter = SerializerFacade.Deserialize(Of Counter)(SerializerFacade.SerializeBasic(New Counter With {.Reading = ULong.MaxValue}).ToString())
+        Assert.Equal(ULong.MaxValue, counter.Reading)
+
+        Dim folder As New Folder With {.Home = New Address With {.City = "Bonn"}, .Places = {New Address With {.City = "Ulm", .Zip = 89073}}}
+        Dim back = SerializerFacade.Deserialize(Of Folder)(SerializerFacade.SerializeBasic(folder).ToString())
+        Assert.Equal("Bonn", back.Home.City)
+        Assert.Null(back.Friends)
+        Assert.Equal(89073, back.Places.Single().Zip)
+        Assert.Contains("City=""Ulm""", SerializerFacade.SerializeWithAttributeInformation(folder).ToString())
     End Sub
 
     <Fact>

@@ -47,6 +47,32 @@ Public Class ServiceProviderTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PrintedCellsStandUnderTheirHeadersAndAFullLastPageEndsThePrint()
+        Using form As New Form, page As New Bitmap(400, 300), g = Graphics.FromImage(page)
+            Dim grid As New DataGridView With {.AllowUserToAddRows = False}
+            form.Controls.Add(grid)
+            form.Show()
+            grid.Columns.Add(New DataGridViewTextBoxColumn With {.HeaderText = "", .Width = 100})
+            grid.Columns.Add(New DataGridViewCheckBoxColumn With {.HeaderText = "", .Width = 100})
+            grid.Columns.Add(New DataGridViewTextBoxColumn With {.HeaderText = "", .Width = 100})
+            grid.Rows.Add("", True, "X")
+            grid.Rows.Add("", False, "X")
+            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+            Dim document As New Printing.PrintDocument With {.DocumentName = CStr(GetType(DataGridViewServiceProvider).GetMethod("GetOrRegisterDGVKey", flags).Invoke(Nothing, {grid}))}
+            g.Clear(Color.White)
+            ' Margins 300 wide from x 50: each column takes 100, the third starts at 250; the two rows fill the page.
+            Dim fontHeight = CInt(g.MeasureString("Zg", New Font("Arial", 10, FontStyle.Bold)).Height)
+            Dim firstRow = CInt(20 + fontHeight * 1.4)
+            Dim e As New Printing.PrintPageEventArgs(g, New Rectangle(50, 20, 300, firstRow + 2 * fontHeight - 21), New Rectangle(0, 0, 400, 300), Nothing)
+            GetType(DataGridViewServiceProvider).GetMethod("OnPrintPage", flags).Invoke(Nothing, {document, e})
+            Assert.False(e.HasMorePages)
+            Dim inked = Function(fromX As Integer, toX As Integer) Enumerable.Range(fromX, toX - fromX).Any(Function(x) Enumerable.Range(firstRow, 2 * fontHeight).Any(Function(y) page.GetPixel(x, y).R < 128))
+            Assert.True(inked(250, 350))
+            Assert.False(inked(150, 250))
+        End Using
+    End Sub
+
     Private Shared ReadOnly m_Seen As New List(Of String)
 
     ' Page setup: OK; preview: once its pages are drawn, print them to the default printer and close.

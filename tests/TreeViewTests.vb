@@ -29,6 +29,15 @@ Public Class TreeViewTests
             Dim unter = root.Nodes(0)
             WaitFor(Function() unter.Nodes.Count > 0)
             Assert.Equal({"Tief", "notiz.txt"}, unter.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
+            Assert.Equal(Utilites.FileUtility.GetFileInfo(Path.Combine(baseDir, "liste.txt")), tree.GetFileInfo(Path.Combine(baseDir, "liste.txt")))
+
+            ' A base folder named like the folder it lies in.
+            Dim inner = Path.Combine(baseDir, Path.GetFileName(baseDir))
+            Directory.CreateDirectory(inner)
+            File.WriteAllText(Path.Combine(inner, "innen.txt"), "")
+            tree.BaseDir = inner
+            WaitFor(Function() tree.Nodes(0).Nodes.Count > 0)
+            Assert.Equal({"innen.txt"}, tree.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray())
         End Using
     End Sub
 End Class

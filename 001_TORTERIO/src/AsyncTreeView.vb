@@ -91,7 +91,7 @@ Public Class AsyncTreeView
         ' with RootName, then gives the absolute path. Example: C:\Data\Sub\ gives RootName Sub
         ' and mDir C:\Data\, so BaseDir then reads back C:\Data\. For a drive root, RootName stays
         ' C:\ and mDir is unchanged.
-        mDir = mDir.Replace(System.IO.Path.DirectorySeparatorChar & RootName, "")
+        If RootName <> mDir Then mDir = mDir.Substring(0, mDir.Length - RootName.Length - 1)
         RootNode = Nodes.Add(RootName)
         RootNode.Tag = New NodeInfo(False)
         RootNode.ImageKey = "DirClosed"
@@ -297,15 +297,15 @@ Public Class AsyncTreeView
     End Function
 
     ''' <summary>
-    ''' Returns "" when no item name matches FileName, ignoring case. Otherwise returns ";" plus the
+    ''' Returns "" when no item of the file's folder has its name, ignoring case. Otherwise returns ";" plus the
     ''' details of columns 9 to 14, each ending in ";", e.g. ";a;b;c;d;e;f;".
     ''' </summary>
     Public Function GetFileInfo(ByVal FileName As String) As String
         Dim sh As Shell32.Shell = New Shell32.Shell()
         GetFileInfo = ""
-        Dim sf As Shell32.Folder = sh.NameSpace(Path.GetFullPath(FileName))
+        Dim sf As Shell32.Folder = sh.NameSpace(Path.GetDirectoryName(Path.GetFullPath(FileName)))
         For Each sfi As Shell32.FolderItem In sf.Items()
-            If UCase(FileName) = UCase(sfi.Name) Then
+            If UCase(Path.GetFileName(FileName)) = UCase(sfi.Name) Then
                 GetFileInfo = ";"
                 For j As Integer = 9 To 14
                     GetFileInfo = GetFileInfo & sf.GetDetailsOf(sfi, j) & ";"

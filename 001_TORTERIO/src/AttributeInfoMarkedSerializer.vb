@@ -20,6 +20,8 @@ Public Class AttributeInfoMarkedSerializer
         ' The start tag is left open. WriteXmlAttribute appends ">" after the property flagged
         ' IsLastBasicTypeAttribute.
         stringStream.AppendFormat("<{0} ", GetCachedElementName(sourceType, objectInfo))
+        ' With no attribute-type property no attribute closes the start tag, so it closes here.
+        If Not objectInfo.propertyInfoDic.Values.Any(Function(p) p.IsLastBasicTypeAttribute) Then stringStream.Append(">"c)
     End Sub
 
     Public Overrides Sub WriteElementEnd(stringStream As System.Text.StringBuilder, sourceType As System.Type,

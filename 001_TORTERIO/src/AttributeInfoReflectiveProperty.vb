@@ -15,15 +15,17 @@ Public Class AttributeInfoReflectiveProperty
         Dim value As String = Nothing
 
         ' A list is written as a wrapper element named by the XmlArray markup, with each item
-        ' serialized inside it. The value must be a non-Nothing IEnumerable.
+        ' serialized inside it; a Nothing list writes an empty wrapper.
         If isList = True Then
             Dim _length As Integer = 0
             stringStream.AppendFormat("<{0}>", ClassMarkUpAttributesXml.GetXmlArrayAttributeValue(_length))
             Dim listObject = getter.objectGetter(source)
 
-            For Each listItem In DirectCast(listObject, System.Collections.IEnumerable)
-                serializer.Serialize(stringStream, listItem)
-            Next
+            If listObject IsNot Nothing Then
+                For Each listItem In DirectCast(listObject, System.Collections.IEnumerable)
+                    serializer.Serialize(stringStream, listItem)
+                Next
+            End If
             _length = 0
             stringStream.AppendFormat("</{0}>", ClassMarkUpAttributesXml.GetXmlArrayAttributeValue(_length))
 

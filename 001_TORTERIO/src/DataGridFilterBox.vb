@@ -199,11 +199,11 @@ Public Class DataGridFilterBox
                         Else
                             strFilter &= "[" & col.ColumnName & "]='" & Filter.Replace("'", "''") & "' OR "
                         End If
-                    ElseIf IsNumeric(Filter) AndAlso Not col.DataType Is GetType(Date) Then
+                    ElseIf IsNumeric(Filter) AndAlso Type.GetTypeCode(col.DataType) >= TypeCode.SByte AndAlso Type.GetTypeCode(col.DataType) <= TypeCode.Decimal Then
                         ' A comma becomes the decimal point and outer points are trimmed: "3,5"
-                        ' gives "3.5". Only text left with exactly one point is compared.
+                        ' gives "3.5". Only text left with at most one point is compared.
                         Dim sZahl As String = Filter.Replace(",", ".").TrimEnd(".").TrimStart(".")
-                        If CharCount(sZahl, ".") = 1 Then
+                        If CharCount(sZahl, ".") <= 1 Then
                             strFilter &= "[" & col.ColumnName & "]=" & sZahl & " OR "
                         End If
                     End If
@@ -233,7 +233,7 @@ Public Class DataGridFilterBox
             Dim adv = CType(Datagrid, ADGV.AdvancedDataGridView)
             If adv.FilterString <> String.Empty Then
                 If strFilter <> String.Empty Then
-                    strFilter &= " and "
+                    strFilter = "(" & strFilter & ") and "
                 End If
                 strFilter &= adv.FilterString
             End If

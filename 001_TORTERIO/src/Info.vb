@@ -17,6 +17,10 @@ Public Class ClipboardWatcher : Inherits NativeWindow : Implements IDisposable
     Private _hview As IntPtr
     <DllImport("user32")> Private Shared Function SetClipboardViewer(hWnd As IntPtr) As IntPtr
     End Function
+    <DllImport("user32")> Private Shared Function ChangeClipboardChain(hWndRemove As IntPtr, hWndNewNext As IntPtr) As Boolean
+    End Function
+    <DllImport("user32")> Private Shared Function SendMessage(hWnd As IntPtr, msg As Integer, wParam As IntPtr, lParam As IntPtr) As IntPtr
+    End Function
 
     Private Sub New()
         Me.CreateHandle(New CreateParams())
@@ -26,9 +30,20 @@ Public Class ClipboardWatcher : Inherits NativeWindow : Implements IDisposable
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
         Const WM_DRAWCLIPBOARD As Integer = &H308
+        Const WM_CHANGECBCHAIN As Integer = &H30D
         Select Case m.Msg
             Case WM_DRAWCLIPBOARD
                 If Me.RaiseChangeEvent Then RaiseEvent Changed(Me, EventArgs.Empty)
+                ' Every viewer in the chain hands the notice on to the next one.
+                If _hview <> IntPtr.Zero Then SendMessage(_hview, m.Msg, m.WParam, m.LParam)
+            Case WM_CHANGECBCHAIN
+                ' The window that leaves the chain is either the next one, then its successor
+                ' takes its place, or one further down, which hears of it from the next one.
+                If m.WParam = _hview Then
+                    _hview = m.LParam
+                ElseIf _hview <> IntPtr.Zero Then
+                    SendMessage(_hview, m.Msg, m.WParam, m.LParam)
+                End If
         End Select
         MyBase.WndProc(m)
     End Sub
@@ -38,8 +53,8 @@ Public Class ClipboardWatcher : Inherits NativeWindow : Implements IDisposable
             If disposing Then
             End If
 
+            ChangeClipboardChain(Me.Handle, _hview)
             Me.DestroyHandle()
-            Dim hret As IntPtr = SetClipboardViewer(_hview)
         End If
         Me.disposedValue = True
     End Sub

@@ -84,7 +84,7 @@ Public Class MultiSelectEditor
     Private Sub trvValues_NodeMouseClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles trvValues.NodeMouseClick
         If e.Node.Checked AndAlso Not pSelectedItemsDict.ContainsKey(e.Node.Text) Then
             pSelectedItemsDict.Add(e.Node.Text, "")
-        ElseIf pSelectedItemsDict.ContainsKey(e.Node.Text) Then
+        ElseIf Not e.Node.Checked AndAlso pSelectedItemsDict.ContainsKey(e.Node.Text) Then
             pSelectedItemsDict.Remove(e.Node.Text)
         End If
     End Sub

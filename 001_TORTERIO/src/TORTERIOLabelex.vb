@@ -57,4 +57,10 @@ Public Class TORTERIOLabelEx
 
     End Function
 
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        ' The filter registered in New is taken out again with the label.
+        Application.RemoveMessageFilter(Me)
+        MyBase.Dispose(disposing)
+    End Sub
+
 End Class

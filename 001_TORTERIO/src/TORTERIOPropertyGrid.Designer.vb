@@ -9,6 +9,8 @@ Partial Class TORTERIOPropertyGrid
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
+            ' A disposed grid is no longer found under its name.
+            If m_Instances.ContainsKey(Name) AndAlso m_Instances(Name) Is Me Then m_Instances.Remove(Name)
         Finally
             MyBase.Dispose(disposing)
         End Try

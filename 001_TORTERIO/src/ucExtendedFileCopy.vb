@@ -228,11 +228,11 @@ Public Class ucExtendedFileCopy
     ''' </summary>
     Private Sub SaveElements(path As String)
         Try
-            Dim myWriter As New System.IO.StreamWriter(path)
-            Dim mySerializer As New System.Xml.Serialization.XmlSerializer(m_OrdnerCheck.GetType)
+            Using myWriter As New System.IO.StreamWriter(path)
+                Dim mySerializer As New System.Xml.Serialization.XmlSerializer(m_OrdnerCheck.GetType)
 
-            mySerializer.Serialize(myWriter, m_OrdnerCheck)
-            myWriter.Close()
+                mySerializer.Serialize(myWriter, m_OrdnerCheck)
+            End Using
 
             MsgBox("Speichern erfolgreich abgeschlossen!", MsgBoxStyle.Information)
         Catch ex As Exception
@@ -241,38 +241,38 @@ Public Class ucExtendedFileCopy
     End Sub
     Private Sub LoadElements(path As String)
         Try
-            Dim reader As New System.IO.StreamReader(path)
-            Dim deserializer As New System.Xml.Serialization.XmlSerializer(m_OrdnerCheck.GetType)
-            Dim file As ExtendedFileCopy
+            Using reader As New System.IO.StreamReader(path)
+                Dim deserializer As New System.Xml.Serialization.XmlSerializer(m_OrdnerCheck.GetType)
+                Dim file As ExtendedFileCopy
 
-            file = deserializer.Deserialize(reader)
+                file = deserializer.Deserialize(reader)
 
-            If file IsNot Nothing Then
-                ' Move both handlers from the old instance to the deserialized one. Otherwise
-                ' progress and finish events from the loaded object would never reach this panel.
-                RemoveHandler m_OrdnerCheck.FileCopied, AddressOf FileCopyied
-                RemoveHandler m_OrdnerCheck.CopyFinished, AddressOf CopyFinished
-                m_OrdnerCheck = file
-                AddHandler m_OrdnerCheck.FileCopied, AddressOf FileCopyied
-                AddHandler m_OrdnerCheck.CopyFinished, AddressOf CopyFinished
-                ' Conflicts stored in the file are discarded. The check started after loading
-                ' rebuilds them from the current disk state.
-                m_OrdnerCheck.ConflictedElements.Clear()
+                If file IsNot Nothing Then
+                    ' Move both handlers from the old instance to the deserialized one. Otherwise
+                    ' progress and finish events from the loaded object would never reach this panel.
+                    RemoveHandler m_OrdnerCheck.FileCopied, AddressOf FileCopyied
+                    RemoveHandler m_OrdnerCheck.CopyFinished, AddressOf CopyFinished
+                    m_OrdnerCheck = file
+                    AddHandler m_OrdnerCheck.FileCopied, AddressOf FileCopyied
+                    AddHandler m_OrdnerCheck.CopyFinished, AddressOf CopyFinished
+                    ' Conflicts stored in the file are discarded. The check started after loading
+                    ' rebuilds them from the current disk state.
+                    m_OrdnerCheck.ConflictedElements.Clear()
 
-                ' These setters raise ValueChanged and CheckedChanged, which write back into
-                ' m_OrdnerCheck. The swap above must happen first so the loaded instance receives
-                ' its own values. A PathLength outside 0..1000 makes the NumericUpDown throw, and
-                ' the catch below reports it.
-                nudLength.Value = file.PathLength
-                cbOverwrite.Checked = file.Overwrite
-                tbQuellOrdner.Text = file.OrigStartPath
-                tbZielOrdner.Text = file.NewStartPath
+                    ' These setters raise ValueChanged and CheckedChanged, which write back into
+                    ' m_OrdnerCheck. The swap above must happen first so the loaded instance receives
+                    ' its own values. A PathLength outside 0..1000 makes the NumericUpDown throw, and
+                    ' the catch below reports it.
+                    nudLength.Value = file.PathLength
+                    cbOverwrite.Checked = file.Overwrite
+                    tbQuellOrdner.Text = file.OrigStartPath
+                    tbZielOrdner.Text = file.NewStartPath
 
-                MsgBox("Laden erfolgreich abgeschlossen!", MsgBoxStyle.Information)
-            Else
-                MsgBox("Laden fehlgeschlagen!", MsgBoxStyle.Information)
-            End If
-            reader.Close()
+                    MsgBox("Laden erfolgreich abgeschlossen!", MsgBoxStyle.Information)
+                Else
+                    MsgBox("Laden fehlgeschlagen!", MsgBoxStyle.Information)
+                End If
+            End Using
 
         Catch ex As Exception
             MsgBox("Fehler beim Laden!" & vbNewLine & ex.ToString, MsgBoxStyle.Exclamation)

@@ -231,8 +231,8 @@ Public Class ucPrinterSettings
     ' Structures
     <StructLayout(LayoutKind.Sequential)>
     Public Structure PRINTER_DEFAULTS
-        Dim pDatatype As Int32
-        Dim pDevMode As Int32
+        Dim pDatatype As IntPtr
+        Dim pDevMode As IntPtr
         Dim DesiredAccess As Int32
     End Structure
 
@@ -246,13 +246,13 @@ Private Shared Function ClosePrinter(ByVal hPrinter As IntPtr) As Boolean : End 
     <DllImport("winspool.Drv", EntryPoint:="DocumentPropertiesW", SetLastError:=True, ExactSpelling:=True, CallingConvention:=CallingConvention.StdCall)> _
 Private Shared Function DocumentProperties(ByVal hwnd As IntPtr, ByVal hPrinter As IntPtr, _
         <MarshalAs(UnmanagedType.LPWStr)> ByVal pDeviceName As String, ByVal pDevModeOutput As IntPtr, _
-        <[In]()> ByRef pDevModeInput As IntPtr, ByVal fMode As Integer) As Integer
+        <[In]()> ByVal pDevModeInput As IntPtr, ByVal fMode As Integer) As Integer
     End Function
 
     <DllImport("winspool.Drv", EntryPoint:="AdvancedDocumentPropertiesW", SetLastError:=True, ExactSpelling:=True, CallingConvention:=CallingConvention.StdCall)> _
 Private Shared Function AdvancedDocumentProperties(ByVal hwnd As IntPtr, ByVal hPrinter As IntPtr, _
         <MarshalAs(UnmanagedType.LPWStr)> ByVal pDeviceName As String, ByVal pDevModeOutput As IntPtr, _
-        <[In]()> ByRef pDevModeInput As IntPtr) As Integer
+        <[In]()> ByVal pDevModeInput As IntPtr) As Integer
     End Function
 
     <DllImport("kernel32.dll")> _
@@ -294,6 +294,7 @@ Private Shared Function AdvancedDocumentProperties(ByVal hwnd As IntPtr, ByVal h
             RetVal = DocumentProperties(pHandle, hPrinter, printerSettings.PrinterName, pdevmodeReserve, pDevmodeInMemory, DM_OUT_BUFFER_ALL)
 
             GlobalUnlock(hDevmode)
+            GlobalFree(hDevmode)
 
             ' 1 means the user confirmed the driver dialog. Otherwise the settings are left as
             ' they were.
@@ -301,7 +302,7 @@ Private Shared Function AdvancedDocumentProperties(ByVal hwnd As IntPtr, ByVal h
                 printerSettings.SetHdevmode(pdevmodeReserve)
                 printerSettings.DefaultPageSettings.SetHdevmode(pdevmodeReserve)
 
-                pDevmode = DirectCast(Marshal.PtrToStructure(hDevmode, GetType(PrinterSettingsHelper.DEVMODE)), PrinterSettingsHelper.DEVMODE)
+                pDevmode = DirectCast(Marshal.PtrToStructure(pdevmodeReserve, GetType(PrinterSettingsHelper.DEVMODE)), PrinterSettingsHelper.DEVMODE)
             End If
             Marshal.FreeHGlobal(pdevmodeReserve)
 

@@ -59,11 +59,11 @@ Public Class BugNode
         Me.SelectedImageIndex = imageIndex
     End Sub
     Private Sub CombineText()
-        Me.Text &= " " & Me.Count
+        If Me.Count.Length > 0 Then Me.Text &= " " & Me.Count
     End Sub
     Private Sub ReplaceCount(ByVal count As String)
-        If Me.Count.Length > 0 Then
-            Me.Text = Me.Text.Replace(" " & Me.Count, "")
+        If Me.Count.Length > 0 AndAlso Me.Text.EndsWith(" " & Me.Count) Then
+            Me.Text = Me.Text.Substring(0, Me.Text.Length - Me.Count.Length - 1)
         End If
     End Sub
     Public Sub ExpandByName(ByVal name As String)

@@ -131,7 +131,7 @@ Partial Public Class FBugView
             Me.m_IsLoaded = True
             Me.LoadView()
         Catch ex As Exception
-
+            MsgBox("Fehler beim Laden der Ansicht!" & vbNewLine & ex.ToString, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub

@@ -388,9 +388,9 @@ Partial Public Class FBugView
             Dim colName As String = dgvBugNet.Columns(e.ColumnIndex).Name
 
             If (colName = colProjectName.Name) Then
-                ' The project name column opens the issue page with the project id appended, the
-                ' id column with the issue id; the value is appended as it stands.
-                Process.Start(My.Settings.IssuePage & dgvBugNet(colProjectId.Name, e.RowIndex).Value)
+                ' The project name column opens the project page with the project id appended, the
+                ' id column the issue page with the issue id; the value is appended as it stands.
+                Process.Start(My.Settings.ProjectPage & dgvBugNet(colProjectId.Name, e.RowIndex).Value)
             ElseIf (colName = colId.Name) Then
                 Process.Start(My.Settings.IssuePage & dgvBugNet(colIssueID.Name, e.RowIndex).Value)
             End If

@@ -262,7 +262,7 @@ Partial Public Class FBugView
             ShowItemCount() 'nur um die momentane Zeilenanzahl des Grid anzuzeigen.
 
         Catch ex As Exception
-
+            MsgBox("Fehler beim Filtern!" & vbNewLine & ex.ToString, MsgBoxStyle.Exclamation)
         Finally
             m_AllowChanges = True
         End Try

@@ -346,6 +346,10 @@ Partial Public Class FBugView
                         Dim fs As System.IO.FileStream = System.IO.File.Create(filename)
                         ms.WriteTo(fs)
                         fs.Close()
+
+                        ' Stored like an Outlook item: the subject is the file name without ".msg".
+                        DbLayer.InsertMail(My.Settings.UserName, dgvBugNet.SelectedRows(0).Cells(colIssueID.Name).Value, Now(), ms.ToArray(), IO.Path.GetFileNameWithoutExtension(filenames(fileindex)))
+                        FillAttachedMails(dgvBugNet.SelectedRows(0).Cells(colIssueID.Name).Value)
                     Next
 
                 End If

@@ -35,6 +35,7 @@ Partial Class FOptions
         Me.nudTimerRefresh = New System.Windows.Forms.NumericUpDown()
         Me.lMinutes = New System.Windows.Forms.Label()
         Me.cbKalendarVisible = New System.Windows.Forms.CheckBox()
+        Me.cbOnlyKalendar = New System.Windows.Forms.CheckBox()
         Me.gbLists = New System.Windows.Forms.GroupBox()
         Me.lbLists = New System.Windows.Forms.ListBox()
         Me.lListName = New System.Windows.Forms.Label()
@@ -134,6 +135,7 @@ Partial Class FOptions
         Me.gbRefresh.Controls.Add(Me.nudTimerRefresh)
         Me.gbRefresh.Controls.Add(Me.lMinutes)
         Me.gbRefresh.Controls.Add(Me.cbKalendarVisible)
+        Me.gbRefresh.Controls.Add(Me.cbOnlyKalendar)
         Me.gbRefresh.Location = New System.Drawing.Point(12, 98)
         Me.gbRefresh.Name = "gbRefresh"
         Me.gbRefresh.Size = New System.Drawing.Size(416, 80)
@@ -176,6 +178,15 @@ Partial Class FOptions
         Me.cbKalendarVisible.TabIndex = 3
         Me.cbKalendarVisible.Text = "Kalender anzeigen"
         Me.cbKalendarVisible.UseVisualStyleBackColor = True
+        '
+        'cbOnlyKalendar
+        '
+        Me.cbOnlyKalendar.AutoSize = True
+        Me.cbOnlyKalendar.Location = New System.Drawing.Point(200, 50)
+        Me.cbOnlyKalendar.Name = "cbOnlyKalendar"
+        Me.cbOnlyKalendar.TabIndex = 4
+        Me.cbOnlyKalendar.Text = "Nur Kalender anzeigen"
+        Me.cbOnlyKalendar.UseVisualStyleBackColor = True
         '
         'gbLists
         '
@@ -297,6 +308,7 @@ Partial Class FOptions
     Friend WithEvents nudTimerRefresh As NumericUpDown
     Friend WithEvents lMinutes As Label
     Friend WithEvents cbKalendarVisible As CheckBox
+    Friend WithEvents cbOnlyKalendar As CheckBox
     Friend WithEvents gbLists As GroupBox
     Friend WithEvents lbLists As ListBox
     Friend WithEvents lListName As Label

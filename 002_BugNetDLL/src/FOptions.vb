@@ -3,12 +3,9 @@
 ''' </summary>
 Public Class FOptions
     ''' <summary>
-    ''' True, wenn beim Speichern nur die Kalender-Einstellung geändert wurde
+    ''' True, wenn nur der Kalender angezeigt werden soll
     ''' </summary>
     Public Property OnlyKalendar As Boolean = False
-
-    ' Set when a list was created, renamed or deleted while the dialog was open.
-    Private m_ListsChanged As Boolean = False
 
     Public Sub New()
         ' Dieser Aufruf ist für den Designer erforderlich.
@@ -50,7 +47,6 @@ Public Class FOptions
     Private Sub bListNew_Click(sender As Object, e As EventArgs) Handles bListNew.Click
         If Not CheckListName() Then Return
         DbLayer.InsertList(txtListName.Text.Trim(), cbFilterList.Checked)
-        m_ListsChanged = True
         LoadLists(txtListName.Text.Trim())
     End Sub
 
@@ -61,7 +57,6 @@ Public Class FOptions
         End If
         If Not CheckListName() Then Return
         DbLayer.UpdateListName(CInt(lbLists.SelectedValue), txtListName.Text.Trim(), cbFilterList.Checked)
-        m_ListsChanged = True
         LoadLists(txtListName.Text.Trim())
     End Sub
 
@@ -72,7 +67,6 @@ Public Class FOptions
         End If
         If MsgBox("Soll die Liste """ & lbLists.Text & """ gelöscht werden?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then Return
         DbLayer.DeleteList(CInt(lbLists.SelectedValue))
-        m_ListsChanged = True
         txtListName.Clear()
         LoadLists(Nothing)
     End Sub
@@ -80,9 +74,7 @@ Public Class FOptions
     Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OK_Button.Click
         Try
             Dim refresh As Integer = CInt(nudTimerRefresh.Value) * 60000
-            OnlyKalendar = Not m_ListsChanged AndAlso cbKalendarVisible.Checked <> My.Settings.KalendarVisible AndAlso
-                txtUserName.Text = My.Settings.UserName AndAlso txtPassword.Text = My.Settings.Password AndAlso
-                cbTimerEnable.Checked = My.Settings.TimerEnable AndAlso refresh = My.Settings.TimerRefresh
+            OnlyKalendar = cbOnlyKalendar.Checked
 
             My.Settings.UserName = txtUserName.Text.Trim()
             My.Settings.Password = txtPassword.Text

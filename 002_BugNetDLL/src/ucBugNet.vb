@@ -85,6 +85,7 @@ Public Class ucBugNet
             End If
 
         Catch ex As Exception
+            MsgBox("Fehler beim Laden des BugNet!" & vbNewLine & ex.ToString, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -144,6 +145,7 @@ Public Class ucBugNet
                     bugView.OutlookApp = Me.OutlookApp
 
                     If OpenForms.ContainsKey(key) Then
+                        bugView.Dispose()
                         OpenForms(key).BringToFront()
                     Else
                         Select Case parentNode.Name
@@ -256,7 +258,7 @@ Public Class ucBugNet
                 BildExtendetTree()
                 GetViewCount()
 
-                RaiseEvent OptionsClosed(My.Settings.KalendarVisible, f.OnlyKalendar)
+                RaiseEvent OptionsClosed(My.Settings.KalendarVisible, Not f.OnlyKalendar)
             End If
             ' This runs even when the dialog was cancelled, so the not-connected button reflects
             ' the current settings.

@@ -256,6 +256,8 @@ Namespace Calendar
 
         Public Sub New()
             InitializeComponent()
+            ' Each calendar gets its own list; the metadata default would be shared by all.
+            Me.SetCurrentValue(AppointmentsProperty, New ObservableCollection(Of Appointment))
             Me.m_Timer.Interval = 1000
         End Sub
 
@@ -588,9 +590,8 @@ Namespace Calendar
                     End If
 
                     Me.SelectedAppointment = selectedAppointment
-                    ' The start date keeps its time of day, so SelectedDayAppointments can return
-                    ' Nothing while an appointment is selected.
-                    Me.SelectedDate = selectedAppointment.StartDate
+                    ' The day of the start date, the key SelectedDayAppointments looks up.
+                    Me.SelectedDate = selectedAppointment.StartDate.Date
                     Me.DetailsSource = New List(Of Object) From {Me.SelectedAppointment.ContentData}
                     Dim tAppArgs As New SelectedAppointmentChangedEventArgs(selectedAppointment)
                     RaiseEvent SelectedAppointmentChanged(Me, tAppArgs)

@@ -50,12 +50,13 @@ Public Class RSACrypto
             Throw New ArgumentNullException("data", "Data darf nicht NULL sein")
         End If
 
-        Dim RSAcsp As RSACryptoServiceProvider = RSAKeyManager.GetRSACsp(rsaKeyOrFileName, "", False)
-        If RSAcsp Is Nothing Then
-            Throw New Exception("Kein gültiger Schlüssel vorhanden.")
-        End If
+        Using RSAcsp As RSACryptoServiceProvider = RSAKeyManager.GetRSACsp(rsaKeyOrFileName, "", False)
+            If RSAcsp Is Nothing Then
+                Throw New Exception("Kein gültiger Schlüssel vorhanden.")
+            End If
 
-        Return Encrypt(data, RSAcsp)
+            Return Encrypt(data, RSAcsp)
+        End Using
     End Function
 
     ''' <summary>
@@ -72,8 +73,9 @@ Public Class RSACrypto
     ''' </param>
     ''' <returns>dechiffriert</returns>
     Public Shared Function Decrypt(ByVal cipherData As String, ByVal rsaKeyOrFileName As String, ByVal privateKeyPassword As String) As String
-        Dim RSAcsp As RSACryptoServiceProvider = RSAKeyManager.GetRSACsp(rsaKeyOrFileName, privateKeyPassword, True)
-        Return Decrypt(cipherData, RSAcsp)
+        Using RSAcsp As RSACryptoServiceProvider = RSAKeyManager.GetRSACsp(rsaKeyOrFileName, privateKeyPassword, True)
+            Return Decrypt(cipherData, RSAcsp)
+        End Using
     End Function
 
     ''' <summary>

@@ -79,6 +79,10 @@ Public Class MFDevice
                 m_Caps.Add(mfCap)
             Next
         Catch ex As Exception
+        Finally
+            ' Frees the camera again, as CleanUp does; the capture activates it anew.
+            SafeRelease(ppSource)
+            m_Activate.ShutdownObject()
         End Try
     End Sub
     Private Function GetCapFromMediaType(ByVal tMediaType As IMFMediaType, ByVal idx As Integer) As Object
@@ -246,6 +250,8 @@ Public Class MFDevice
         For i As Integer = 0 To enumerator.Devices.Count - 1
             If enumerator.Devices(i).m_Name = m_Name Then
                 m_Activate = enumerator.Devices(i).m_Activate
+            Else
+                SafeRelease(enumerator.Devices(i).m_Activate)
             End If
         Next
 
@@ -367,8 +373,8 @@ Public Class MFDevice
             Dim bit As New Drawing.Bitmap(m_CurrentCap.ResWidth, m_CurrentCap.ResHeight, Imaging.PixelFormat.Format24bppRgb)
             Dim bmData As Imaging.BitmapData = bit.LockBits(New Drawing.Rectangle(0, 0, bit.Width, bit.Height), Imaging.ImageLockMode.WriteOnly, bit.PixelFormat)
             ' The straight copy needs a bitmap stride of width * 3, which holds when that is a
-            ' multiple of 4, for example 1280 * 3 = 3840.
-            Marshal.Copy(bytes, 0, bmData.Scan0, bytes.Length)
+            ' multiple of 4, for example 1280 * 3 = 3840. No more than the bitmap holds is copied.
+            Marshal.Copy(bytes, 0, bmData.Scan0, Math.Min(bytes.Length, bmData.Stride * bit.Height))
             bit.UnlockBits(bmData)
             ' This flips the rows top to bottom, because RGB24 frames are stored bottom-up.
             bit.RotateFlip(RotateFlipType.Rotate180FlipX)

@@ -29,7 +29,9 @@ Public Class QRCode
 
             'Grössse ändern
             If maxsize >= 0 AndAlso maxsize <= size.CodeWidth Then
-                Return New Bitmap(ausgabebild, New Size(CInt(maxsize), CInt(maxsize)))
+                Using ausgabebild
+                    Return New Bitmap(ausgabebild, New Size(CInt(maxsize), CInt(maxsize)))
+                End Using
             Else
                 Return ausgabebild
             End If

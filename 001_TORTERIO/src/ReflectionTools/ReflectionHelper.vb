@@ -144,12 +144,13 @@ Namespace ReflectionTools
 
         ''' <summary>
         ''' Dispatches on the QuickType chosen by ReflectiveProperty, so that type must match the
-        ''' property type or the selected delegate is Nothing. UnDefinedObject falls through to
-        ''' objectGetter, whose ToString throws when the value is Nothing.
+        ''' property type or the selected delegate is Nothing. A nullable property, whose QuickType
+        ''' is that of its T, and UnDefinedObject are read through objectGetter; for UnDefinedObject
+        ''' ToString throws when the value is Nothing.
         ''' </summary>
         Public Function GetStringValue(ByVal type As ReflectiveProperty.QuickType, obj As Object) As String
             If IsNullable Then
-
+                Return Convert.ToString(objectGetter(obj))
             End If
 
             If type = ReflectiveProperty.QuickType.[Boolean] Then
@@ -265,6 +266,8 @@ Namespace ReflectionTools
                                             New System.Collections.Generic.List(Of ReflectiveProperty)
 
             For i As Integer = 0 To attr.Length - 1
+                ' A write-only property has no value to write, so it is left out.
+                If Not attr(i).CanRead Then Continue For
                 ' A property counts as a list when its type implements IEnumerable(Of T). String
                 ' is excluded because it implements IEnumerable(Of Char).
                 Dim PropertyInfo As ReflectiveProperty =
@@ -281,12 +284,12 @@ Namespace ReflectionTools
 
             Next
 
-            ' mark the last one as a basic attribute to inject > before it
-            propertyInfoDic.Values.Last.IsLastBasicTypeAttribute = True
+            ' mark the last one as a basic attribute to inject > before it; without one the
+            ' serializer closes the start tag itself
+            If propertyInfoDic.Count > 0 Then propertyInfoDic.Values.Last.IsLastBasicTypeAttribute = True
 
             ' The buffered properties are appended only after the flag is set, which keeps the
-            ' flag on the last attribute-type entry. Last throws when no property has an attribute
-            ' type.
+            ' flag on the last attribute-type entry.
             For Each kv In bufferList
                 propertyInfoDic.Add(kv.info.Name, kv)
             Next
@@ -329,11 +332,11 @@ Namespace ReflectionTools
         End Function
 
         ''' <summary>
-        ''' GetInterfaces does not list the type itself, so a declared type of exactly
-        ''' IEnumerable(Of T) gives False, while IList(Of T) gives True.
+        ''' GetInterfaces does not list the type itself, so the type is checked too: a declared
+        ''' type of exactly IEnumerable(Of T) gives True, as IList(Of T) does.
         ''' </summary>
         Public Shared Function IsIEnumerableOfT(type As Type) As Boolean
-            Return type.GetInterfaces().Any(Function(t) t.IsGenericType AndAlso t.GetGenericTypeDefinition() Is GetType(IEnumerable(Of )))
+            Return type.GetInterfaces().Concat({type}).Any(Function(t) t.IsGenericType AndAlso t.GetGenericTypeDefinition() Is GetType(IEnumerable(Of )))
         End Function
     End Class
 
@@ -467,14 +470,16 @@ Namespace ReflectionTools
 
         ''' <summary>
         ''' The wrapper element is named after the property, not the item type. A Nothing list
-        ''' throws when enumerated, and an empty one writes an empty wrapper.
+        ''' and an empty one write an empty wrapper.
         ''' </summary>
         Public Overridable Sub WriteList(stringStream As Text.StringBuilder, source As Object, serializer As ISimpleSerializer)
             stringStream.AppendFormat("<{0}>", info.Name)
             Dim obj As Object = getter.objectGetter(source)
-            For Each item In CType(obj, IEnumerable)
-                serializer.Serialize(stringStream, item)
-            Next
+            If obj IsNot Nothing Then
+                For Each item In CType(obj, IEnumerable)
+                    serializer.Serialize(stringStream, item)
+                Next
+            End If
 
             stringStream.AppendFormat("</{0}>", info.Name)
         End Sub

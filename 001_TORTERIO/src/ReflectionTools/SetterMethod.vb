@@ -3,8 +3,8 @@ Imports System.Linq.Expressions
 Namespace ReflectionTools
 ''' <summary>
 ''' Holds one compiled setter per supported primitive type for a single property. Only the delegate
-''' whose type equals the property type is built, plus objectSetter; every other field stays
-''' Nothing.
+''' whose type equals the property type (or the T of a Nullable(Of T) one) is built, plus
+''' objectSetter; every other field stays Nothing.
 ''' </summary>
 Public Class SetterMethod
 
@@ -21,7 +21,7 @@ Public Class SetterMethod
     Public singleSetter As Func(Of Object, [Single], Object)
     Public uInt32Setter As Func(Of Object, UInt32, Object)
     Public int64Setter As Func(Of Object, Int64, Object)
-    Public uint64Setter As Func(Of Object, Int64, Object)
+    Public uint64Setter As Func(Of Object, UInt64, Object)
     Public int16Setter As Func(Of Object, Int16, Object)
     Public uint16Setter As Func(Of Object, UInt16, Object)
     Public stringSetter As Func(Of Object, [String], Object)
@@ -45,7 +45,7 @@ Public Class SetterMethod
         Me.singleSetter = GetValueSetter(Of [Single])(info)
         Me.uInt32Setter = GetValueSetter(Of UInt32)(info)
         Me.int64Setter = GetValueSetter(Of Int64)(info)
-        Me.uint64Setter = GetValueSetter(Of Int64)(info)
+        Me.uint64Setter = GetValueSetter(Of UInt64)(info)
         Me.int16Setter = GetValueSetter(Of Int16)(info)
         Me.uint16Setter = GetValueSetter(Of UInt16)(info)
         Me.stringSetter = GetValueSetter(Of [String])(info)
@@ -96,8 +96,8 @@ Public Class SetterMethod
             Me.uInt32Setter(parentObject, UInt32.Parse(value))
         ElseIf type = ReflectiveProperty.QuickType.Int64 Then
             Me.int64Setter(parentObject, Int64.Parse(value))
-        ElseIf type = ReflectiveProperty.QuickType.Int64 Then
-            Me.int64Setter(parentObject, Int64.Parse(value))
+        ElseIf type = ReflectiveProperty.QuickType.UInt64 Then
+            Me.uint64Setter(parentObject, UInt64.Parse(value))
         ElseIf type = ReflectiveProperty.QuickType.Int16 Then
             Me.int16Setter(parentObject, Int16.Parse(value))
         ElseIf type = ReflectiveProperty.QuickType.UInt16 Then
@@ -120,11 +120,12 @@ Public Class SetterMethod
     ''' <summary>
     ''' Compiles a typed Action(instance, value) from an expression tree so repeated sets avoid
     ''' reflection. The Action is wrapped in a Func returning Nothing so every setter field shares
-    ''' one shape. Returns Nothing when T is neither the property type nor Object.
+    ''' one shape. Returns Nothing when T is neither the property type, the T of a nullable one, nor
+    ''' Object.
     ''' </summary>
     Private Shared Function GetValueSetter(Of T)(ByVal info As Reflection.PropertyInfo) As Func(Of Object, T, Object)
-        ' Check if the value type matches
-        If GetType(T) Is info.PropertyType OrElse GetType(T) Is GetType(Object) Then
+        ' Check if the value type matches; a Nullable(Of T) property takes a T too
+        If GetType(T) Is info.PropertyType OrElse GetType(T) Is Nullable.GetUnderlyingType(info.PropertyType) OrElse GetType(T) Is GetType(Object) Then
             Dim m As System.Reflection.MethodInfo = info.GetSetMethod
 
             Dim methodParams As System.Linq.Expressions.ParameterExpression = System.Linq.Expressions.Expression.Parameter(GetType(Object), "instance")
@@ -133,8 +134,8 @@ Public Class SetterMethod
             Dim parameterExpressions As New System.Collections.Generic.List(Of System.Linq.Expressions.Expression)
             ' For T = Object, the value is converted to the setter's parameter type at call time.
             ' This unboxes value types and casts reference types, throwing InvalidCastException on
-            ' a mismatch.
-            If GetType(T) Is GetType(Object) Then
+            ' a mismatch. A T for a Nullable(Of T) parameter is wrapped the same way.
+            If GetType(T) IsNot params(0).ParameterType Then
                 Dim parameterExpression2 As UnaryExpression = System.Linq.Expressions.Expression.Convert(parameterParams, params(0).ParameterType)
                 parameterExpressions.Add(parameterExpression2)
             Else

@@ -82,9 +82,9 @@ Public Class SimpleSerialization
 
 
                 ' A list property's type needs a parameterless constructor and at least one
-                ' generic argument. Each child of the matching element is rebuilt as that argument
-                ' type.
-                Dim tempList As Object = Activator.CreateInstance(oi.propertyInfoDic.Values.ElementAt(i).info.PropertyType)
+                ' generic argument; for an interface such as IEnumerable(Of T) a List(Of T) is
+                ' made. Each child of the matching element is rebuilt as that argument type.
+                Dim tempList As Object = Activator.CreateInstance(If(oi.propertyInfoDic.Values.ElementAt(i).info.PropertyType.IsInterface, GetType(List(Of )).MakeGenericType(oi.propertyInfoDic.Values.ElementAt(i).info.PropertyType.GetGenericArguments()), oi.propertyInfoDic.Values.ElementAt(i).info.PropertyType))
                 Dim templistGenericType As Type = oi.propertyInfoDic.Values.ElementAt(i).info.PropertyType.GetGenericArguments(0)
                 For j As Integer = 0 To element.ChildElements.Count - 1
                     If oi.propertyInfoDic.Values.ElementAt(i).info.Name = element.ChildElements.Item(j).Name Then
@@ -152,6 +152,8 @@ Public Class SimpleSerialization
     Public Overridable Sub WriteElementStart(ByVal stringStream As StringBuilder, ByVal sourceType As Type, ByVal objectInfo As ObjectInfo) Implements ISimpleSerializer.WriteElementStart
         stringStream.Append("<"c)
         stringStream.Append(sourceType.Name)
+        ' With no attribute-type property no attribute closes the start tag, so it closes here.
+        If Not objectInfo.propertyInfoDic.Values.Any(Function(p) p.IsLastBasicTypeAttribute) Then stringStream.Append(">"c)
 
     End Sub
     Public Overridable Sub WriteElementEnd(ByVal stringStream As StringBuilder, ByVal sourceType As Type, ByVal objectInfo As ObjectInfo) Implements ISimpleSerializer.WriteElementEnd

@@ -555,7 +555,7 @@ Public Class TORTERIONameValueCollection : Inherits System.Collections.Specializ
         ' applied below.
         MyBase.New()
         m_TypeFieldInfo = New Dictionary(Of String, Reflection.FieldInfo)
-        If m_TypeFieldInfo Is Nothing Then
+        If m_TypeFieldInfo.Count = 0 Then
             GetClassTypeInfos()
         End If
         Dim kArray As String() = Nothing
@@ -585,10 +585,12 @@ Public Class TORTERIONameValueCollection : Inherits System.Collections.Specializ
         End While
         If kArray IsNot Nothing AndAlso kArray.Length > 0 Then
             For i As Integer = 0 To kArray.Length - 1
-                ' Only the first item of each Values element is kept, so further values under the
-                ' same name are dropped. Values needs an element for every key, and Set replaces
-                ' an earlier value for a repeated key.
-                Me.Set(kArray(i), CStr(vArray(i)(0)))
+                ' Each Values element holds all values of its key; a key added with Nothing has
+                ' none. Values needs an element for every key.
+                If CType(vArray(i), ICollection).Count = 0 Then Me.Add(kArray(i), Nothing)
+                For Each value As Object In CType(vArray(i), IEnumerable)
+                    Me.Add(kArray(i), CStr(value))
+                Next
             Next
         End If
     End Sub

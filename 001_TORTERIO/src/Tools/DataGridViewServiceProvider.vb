@@ -238,9 +238,9 @@ Public Class DataGridViewServiceProvider
 
         Dim ColumnWidthFactor As Double = 1
 
-        ' Scales screen column widths onto the page. For example, columns of 1200 on a page 850
-        ' wide with a left margin of 100 give 1200 / 750 = 1.6.
-        ColumnWidthFactor = sGridWidth / (e.PageBounds.Width - e.MarginBounds.Left)
+        ' Scales screen column widths onto the page between the margins. For example, columns of
+        ' 1200 with margins 750 apart give 1200 / 750 = 1.6.
+        ColumnWidthFactor = sGridWidth / e.MarginBounds.Width
 
         DrawHeader(dgv, e, ColumnWidthFactor)
 
@@ -270,8 +270,8 @@ Public Class DataGridViewServiceProvider
                 'not every cells can be used, filter out by class
 
 
-                If cell.Visible AndAlso TypeOf cell.FormattedValue Is String Then
-                    e.Graphics.DrawString(CStr(cell.FormattedValue) & "", printFont, Brushes.Black, left, top)
+                If cell.Visible Then
+                    If TypeOf cell.FormattedValue Is String Then e.Graphics.DrawString(CStr(cell.FormattedValue) & "", printFont, Brushes.Black, left, top)
                     'calculate left for next cell according to width of actual cell
                     left += (cell.Size.Width / ColumnWidthFactor)
                 End If
@@ -282,7 +282,7 @@ Public Class DataGridViewServiceProvider
             'make sure next line will fit on page, have print to next page enabled via e.hasMorePages
             'continue printing on next page and set current line counter to i so that you can access
             'the next line when printing next page starts.
-            If top > e.MarginBounds.Bottom Then
+            If top > e.MarginBounds.Bottom AndAlso row < dgv.Rows.Count - 1 Then
                 m_CurrentRow = row + 1
                 e.HasMorePages = True
                 Exit For

@@ -49,13 +49,18 @@ Public Class DateTypeEditor
                 ' In VB a Nothing string equals String.Empty, so an unset CurrentDateFormat also
                 ' falls back to DateFormat.
                 Dim usedFormat As String = IIf(CurrentDateFormat = String.Empty, DateFormat, CurrentDateFormat)
+                ' Text is read in the format it is written in, and otherwise as the culture reads it.
+                Dim formattedDate As Date
+                Dim isFormatted As Boolean = TypeOf value Is String AndAlso Date.TryParseExact(CStr(value), usedFormat, Nothing, Globalization.DateTimeStyles.None, formattedDate)
                 ' The editor opens for parseable dates, DBNull, Nothing or an empty string. Any
                 ' other value shows the message and is kept.
-                If IsDate(value) OrElse IsDBNull(value) OrElse value Is Nothing OrElse value = String.Empty Then
+                If isFormatted OrElse IsDate(value) OrElse IsDBNull(value) OrElse value Is Nothing OrElse value = String.Empty Then
                     Dim editDate As Date?
                     editDate = Nothing
                     ' Non-date inputs open the editor with the empty box checked.
-                    If IsDate(value) Then
+                    If isFormatted Then
+                        editDate = formattedDate
+                    ElseIf IsDate(value) Then
                         editDate = CType(value, Date)
                     End If
                     Dim EditorControl As New DateEditor

@@ -33,14 +33,16 @@ Public Class UIFileBrowse
 
         Dim wfes As IWindowsFormsEditorService = CType(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService)
         If Not wfes Is Nothing AndAlso Not context.Instance Is Nothing Then
-            Dim DumForm = New DummyForm
-            ' The host form is shown through the editor service, and its Load event opens the file
-            ' dialog.
-            wfes.ShowDialog(DumForm)
-            ' Cancelling the dialog leaves the property value unchanged.
-            If DumForm.FileDialogResult = Windows.Forms.DialogResult.OK Then
-                Return DumForm.FileDialog.FileName
-            End If
+            Using DumForm = New DummyForm
+                DumForm.FileDialog.Filter = Filter
+                ' The host form is shown through the editor service, and its Load event opens the file
+                ' dialog.
+                wfes.ShowDialog(DumForm)
+                ' Cancelling the dialog leaves the property value unchanged.
+                If DumForm.FileDialogResult = Windows.Forms.DialogResult.OK Then
+                    Return DumForm.FileDialog.FileName
+                End If
+            End Using
 
         End If
 

@@ -15,7 +15,11 @@ Public Class FIpyIW
             ' assemblies loaded after the form opens are not added.
             Dim assems As Reflection.Assembly() = AppDomain.CurrentDomain.GetAssemblies()
             For Each ass As Reflection.Assembly In assems
-                Me.IpyConsole.Scope.Engine.Runtime.LoadAssembly(ass)
+                ' An assembly the runtime refuses is skipped; the others are still loaded.
+                Try
+                    Me.IpyConsole.Scope.Engine.Runtime.LoadAssembly(ass)
+                Catch ex As Exception
+                End Try
             Next
         Catch ex As Exception
         End Try

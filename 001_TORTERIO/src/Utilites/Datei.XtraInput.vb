@@ -187,7 +187,7 @@ Public Class M_Utilities
         ' decides the result.
         Array.Sort(dirs)
         For Each localpath In dirs
-            If localpath.Substring(0, 2) > "2." Then
+            If IO.Path.GetFileName(localpath).Substring(1, 2) > "2." Then
                 ' Only the first marker file found in a folder supplies that folder's version.
                 If System.IO.File.Exists(System.IO.Path.Combine(localpath, "mscorwks.dll")) Then
                     Dim ver = System.Diagnostics.FileVersionInfo.GetVersionInfo(System.IO.Path.Combine(localpath, "mscorwks.dll"))
@@ -219,7 +219,7 @@ End Class
 
 ''' <summary>
 ''' Splits a full path into drive, directories, file name and extensions whenever PathAFile is set.
-''' A parse error is written to Trace and leaves the remaining fields as they were.
+''' A parse error is written to Trace and leaves the remaining fields empty.
 ''' </summary>
 Public Class PathAnalyser
     Private pPath As String
@@ -314,6 +314,8 @@ Public Class PathAnalyser
         Dim regDir = New System.Text.RegularExpressions.Regex("(?<Dirs>[^:][\\\w*\\]\w*\\)")
         Dim regFile = New System.Text.RegularExpressions.Regex("(?<File>\\\w*[.])")
         Dim regExt = New System.Text.RegularExpressions.Regex("(?<Ext>[.][A-Za-z]*)")
+        ' Nothing of an earlier path stays.
+        pDrive = Nothing : pDirs = Nothing : pFile = Nothing : pExtensions = Nothing
         Try
             Dim mtc = regDrive.Match(pPathAFile)
             If mtc.Success Then

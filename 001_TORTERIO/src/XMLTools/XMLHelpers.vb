@@ -102,11 +102,9 @@ Public Class XmlHelpers
         Dim list As New XmlElements()
 
 
-        Dim enc As Byte() = System.Text.Encoding.UTF8.GetBytes(XmlFragement)
-        Dim ms As New MemoryStream(enc)
-
+        ' Read as the text it is, whatever encoding its declaration names.
         Dim reader As XmlReader
-        reader = XmlReader.Create(ms)
+        reader = XmlReader.Create(New StringReader(XmlFragement))
 
         Dim currentElement As XmlElement = Nothing
 

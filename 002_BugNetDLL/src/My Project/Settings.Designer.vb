@@ -113,6 +113,15 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8080/Projects/Project.aspx?pid=")>  _
+        Public ReadOnly Property ProjectPage() As String
+            Get
+                Return CType(Me("ProjectPage"),String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8080/Issues/CreateIssue.aspx?pid=")>  _
         Public ReadOnly Property NewIssuePage() As String
             Get

@@ -112,7 +112,11 @@ Public Class Camera
     End Sub
 
     Private Sub FrameCapturedSync(sender As Object, e As MFFrameCapturedEventArgs)
-        If Me.m_CaptureFrozen = True Then Return
+        If Me.m_CaptureFrozen = True Then
+            ' The photo stays; frames arriving meanwhile are released at once.
+            If e.Image IsNot Nothing Then e.Image.Dispose()
+            Return
+        End If
 
         If e.Exception Is Nothing Then
             ' Dispose the previous frame before replacing it, so each frame is released once.
@@ -138,7 +142,7 @@ Public Class Camera
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
 
-        Me.m_Dev.StopCapture()
+        If Me.m_Dev IsNot Nothing Then Me.m_Dev.StopCapture()
 
         RaiseEvent OnOk(Me, EventArgs.Empty)
 

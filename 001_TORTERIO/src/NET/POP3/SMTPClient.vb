@@ -266,6 +266,9 @@ Public Class SMTPClient
             If sockSMTP.Connected Then
                 Return True
             Else
+                ' A socket that was closed can't connect again, and the address family is the
+                ' server's (IPv4 or IPv6).
+                sockSMTP = New Socket(m_Remote.AddressFamily, SocketType.Stream, ProtocolType.Tcp)
                 sockSMTP.Connect(m_Remote)
                 If sockSMTP.Connected Then
                     sockSMTP.Receive(bufferReceive)
