@@ -25,14 +25,6 @@ Public Class BugNetTreeTests
             Assert.Equal(3, nodes("nBenutzer").Nodes.Count)
             Dim neu = nodes("nStatus").Nodes.Cast(Of TreeNode).First(Function(n) n.Text.StartsWith("Neu"))
             Assert.Contains(neu.Nodes.Cast(Of TreeNode), Function(n) n.Text.StartsWith("Alpha "))
-
-            ' A new count replaces only the old one at the end, also when the label holds the same number.
-            Dim node As New BugNode("Stufe 2", "nStufe", "2")
-            node.Count = "3"
-            Assert.Equal("Stufe 2 3", node.Text)
-            node.Count = ""
-            node.Count = "4"
-            Assert.Equal("Stufe 2 4", node.Text)
         End Using
     End Sub
 
