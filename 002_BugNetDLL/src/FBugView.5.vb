@@ -62,8 +62,8 @@ Partial Public Class FBugView
                     End If
                 Next
                 ' With nothing ticked, item 0 is ticked as the catch-all. This assumes the box has
-                ' at least one item; an empty box throws here, and the empty Catch swallows it,
-                ' leaving the filter unchanged.
+                ' at least one item; an empty box throws here, and the Catch reports it, leaving
+                ' the filter unchanged.
                 If mSelectedListProject.Count = 0 Then
                     cbcbProject.CheckBoxItems(0).Checked = True
                     ReFilter = True
