@@ -75,6 +75,11 @@ Public Class UIFileBrowse
             pResult = FileDialog.ShowDialog()
             Me.Close()
         End Sub
+
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then FileDialog.Dispose()
+            MyBase.Dispose(disposing)
+        End Sub
     End Class
 
 End Class
