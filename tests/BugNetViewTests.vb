@@ -238,7 +238,7 @@ Public Class BugNetViewTests
             Assert.Equal("Phase 1", issue(8)("MilestoneName"))
             Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmiAssigneUser"), Sub(f) Choose(f, "cmbUser", "Clara Wolf"))
             Assert.Equal("clara", issue(8)("AssignedUsername"))
-            Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmoInternenStatusSetzen"), Sub(f) Choose(f, "cmbStatus", "Eingeplant"))
+            Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmiInternenStatusSetzen"), Sub(f) Choose(f, "cmbStatus", "Eingeplant"))
             Assert.Equal("Eingeplant", issue(8)("StatusIntern"))
             Act(view, 8, Part(Of ToolStripMenuItem)(view, "tsmiAddComment"), Sub(f)
                                                                                Part(Of TextBox)(f, "txtComment").Text = "Aus dem Kontextmenü"

@@ -49,7 +49,6 @@ Public Class BugNode
     End Sub
     Public Sub New(ByVal text As String, ByVal name As String, ByVal imageIndex As Integer)
         Me.New(text, name)
-        Me.Count = Count
         Me.ImageIndex = imageIndex
         Me.SelectedImageIndex = imageIndex
     End Sub

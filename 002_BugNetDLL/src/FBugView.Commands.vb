@@ -274,10 +274,10 @@ Partial Public Class FBugView
 
                 ElseIf sColumnName = colSave.Name Then
 
-                    Dim prevRow As DataGridViewRow = dgvAttachment.Rows(e.RowIndex)
+                    Dim row As DataGridViewRow = dgvAttachment.Rows(e.RowIndex)
                     ' The download page is opened in the browser with the attachment id taken from
                     ' the clicked row.
-                    Call Process.Start("http://www.bugtracker.example/Webreport/Issues/UserControls/DownloadAttachment.axd?id=" & prevRow.Cells(colAttId.Name).Value)
+                    Call Process.Start("http://www.bugtracker.example/Webreport/Issues/UserControls/DownloadAttachment.axd?id=" & row.Cells(colAttId.Name).Value)
 
                 End If
 
@@ -333,9 +333,9 @@ Partial Public Class FBugView
                     Next
                 Else
                     ' use the raw drop data 
-                    Dim m_ddo As OutlookDataObject = New OutlookDataObject(e.Data)
-                    Dim filenames() As String = CType(m_ddo.GetData("FileGroupDescriptorW"), String())
-                    Dim filestreams() As System.IO.MemoryStream = CType(m_ddo.GetData("FileContents"), System.IO.MemoryStream())
+                    Dim dataObject As OutlookDataObject = New OutlookDataObject(e.Data)
+                    Dim filenames() As String = CType(dataObject.GetData("FileGroupDescriptorW"), String())
+                    Dim filestreams() As System.IO.MemoryStream = CType(dataObject.GetData("FileContents"), System.IO.MemoryStream())
 
                     ' use the fileindex to extract the msg
                     For fileindex = 0 To filenames.Length - 1
@@ -441,7 +441,7 @@ Partial Public Class FBugView
 
             ' Erstellung der Klassen und des Xml-Serializers
             Dim colWidth As New SerializeableDataVisualizer
-            Dim xmlSerClientProxys As New XmlSerializer(GetType(SerializeableDataVisualizer))
+            Dim xmlSerializer As New XmlSerializer(GetType(SerializeableDataVisualizer))
             Dim myStringWriter As New StringWriter()
 
             ' The grid's DataSource must be a DataTable. Otherwise the cast throws and an empty
@@ -459,7 +459,7 @@ Partial Public Class FBugView
             Next
 
             ' Objekt serialisieren
-            xmlSerClientProxys.Serialize(myStringWriter, colWidth)
+            xmlSerializer.Serialize(myStringWriter, colWidth)
 
             ' serialisiertes Objekt als Erfolg zurückgeben
             result = myStringWriter.ToString()
@@ -478,13 +478,12 @@ Partial Public Class FBugView
     Public Sub SetSerializedColumnWidth(ByVal serializedString As String)
         Try
             ' Erstellung der Klassen und des Xml-Serializers
-            Dim sXMLString As String = serializedString
-            Dim xmlSerClientProxys As New XmlSerializer(GetType(SerializeableDataVisualizer))
-            Dim mySR As New StringReader(sXMLString)
+            Dim xmlSerializer As New XmlSerializer(GetType(SerializeableDataVisualizer))
+            Dim mySR As New StringReader(serializedString)
             Dim colWidthNew As SerializeableDataVisualizer
 
             ' Objekt deserializieren
-            colWidthNew = CType(xmlSerClientProxys.Deserialize(mySR), SerializeableDataVisualizer)
+            colWidthNew = CType(xmlSerializer.Deserialize(mySR), SerializeableDataVisualizer)
 
             Dim iTempList As New List(Of Integer)
             iTempList.AddRange(colWidthNew.DisplayIndex)

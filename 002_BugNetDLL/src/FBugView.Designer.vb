@@ -53,7 +53,7 @@ Partial Class FBugView
         Me.tsmiToMileStone = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiAssigneUser = New System.Windows.Forms.ToolStripMenuItem()
         Me.tsmiAddComment = New System.Windows.Forms.ToolStripMenuItem()
-        Me.tsmoInternenStatusSetzen = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiInternenStatusSetzen = New System.Windows.Forms.ToolStripMenuItem()
         Me.SplitContainer1 = New System.Windows.Forms.SplitContainer()
         Me.clEstimateSum = New System.Windows.Forms.Label()
         Me.dtpBisTime = New System.Windows.Forms.DateTimePicker()
@@ -117,7 +117,7 @@ Partial Class FBugView
         Me.colMail = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colMailId = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.tColMailByte = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.tpNotifictions = New System.Windows.Forms.TabPage()
+        Me.tpNotifications = New System.Windows.Forms.TabPage()
         Me.ToolStrip1 = New System.Windows.Forms.ToolStrip()
         Me.tsbAddNotification = New System.Windows.Forms.ToolStripButton()
         Me.tspDeleteNotification = New System.Windows.Forms.ToolStripButton()
@@ -180,7 +180,7 @@ Partial Class FBugView
         CType(Me.dgvAttachment, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.tpMails.SuspendLayout()
         CType(Me.dgvMails, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.tpNotifictions.SuspendLayout()
+        Me.tpNotifications.SuspendLayout()
         Me.ToolStrip1.SuspendLayout()
         CType(Me.dgvNotification, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -424,7 +424,7 @@ Partial Class FBugView
         '
         'cmsList
         '
-        Me.cmsList.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiRemove, Me.tsmiStatus, Me.tsmiSolved, Me.tsmiClosed, Me.tsmiToMileStone, Me.tsmiAssigneUser, Me.tsmiAddComment, Me.tsmoInternenStatusSetzen})
+        Me.cmsList.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiRemove, Me.tsmiStatus, Me.tsmiSolved, Me.tsmiClosed, Me.tsmiToMileStone, Me.tsmiAssigneUser, Me.tsmiAddComment, Me.tsmiInternenStatusSetzen})
         Me.cmsList.Name = "cmsList"
         Me.cmsList.Size = New System.Drawing.Size(205, 180)
         '
@@ -479,12 +479,12 @@ Partial Class FBugView
         Me.tsmiAddComment.Size = New System.Drawing.Size(204, 22)
         Me.tsmiAddComment.Text = "Kommentar schreiben"
         '
-        'tsmoInternenStatusSetzen
+        'tsmiInternenStatusSetzen
         '
-        Me.tsmoInternenStatusSetzen.Image = My.Resources.Resources.alsavex_24
-        Me.tsmoInternenStatusSetzen.Name = "tsmoInternenStatusSetzen"
-        Me.tsmoInternenStatusSetzen.Size = New System.Drawing.Size(204, 22)
-        Me.tsmoInternenStatusSetzen.Text = "Internen Status setzen"
+        Me.tsmiInternenStatusSetzen.Image = My.Resources.Resources.alsavex_24
+        Me.tsmiInternenStatusSetzen.Name = "tsmiInternenStatusSetzen"
+        Me.tsmiInternenStatusSetzen.Size = New System.Drawing.Size(204, 22)
+        Me.tsmiInternenStatusSetzen.Text = "Internen Status setzen"
         '
         'SplitContainer1
         '
@@ -891,7 +891,7 @@ Partial Class FBugView
         Me.tcProperties.Controls.Add(Me.tpComments)
         Me.tcProperties.Controls.Add(Me.tpAttachments)
         Me.tcProperties.Controls.Add(Me.tpMails)
-        Me.tcProperties.Controls.Add(Me.tpNotifictions)
+        Me.tcProperties.Controls.Add(Me.tpNotifications)
         Me.tcProperties.Dock = System.Windows.Forms.DockStyle.Fill
         Me.tcProperties.Location = New System.Drawing.Point(0, 0)
         Me.tcProperties.Name = "tcProperties"
@@ -1218,16 +1218,16 @@ Partial Class FBugView
         Me.tColMailByte.ReadOnly = True
         Me.tColMailByte.Visible = False
         '
-        'tpNotifictions
+        'tpNotifications
         '
-        Me.tpNotifictions.Controls.Add(Me.ToolStrip1)
-        Me.tpNotifictions.Controls.Add(Me.dgvNotification)
-        Me.tpNotifictions.Location = New System.Drawing.Point(4, 22)
-        Me.tpNotifictions.Name = "tpNotifictions"
-        Me.tpNotifictions.Size = New System.Drawing.Size(1705, 223)
-        Me.tpNotifictions.TabIndex = 11
-        Me.tpNotifictions.Text = "Benachrichtigungen"
-        Me.tpNotifictions.UseVisualStyleBackColor = True
+        Me.tpNotifications.Controls.Add(Me.ToolStrip1)
+        Me.tpNotifications.Controls.Add(Me.dgvNotification)
+        Me.tpNotifications.Location = New System.Drawing.Point(4, 22)
+        Me.tpNotifications.Name = "tpNotifications"
+        Me.tpNotifications.Size = New System.Drawing.Size(1705, 223)
+        Me.tpNotifications.TabIndex = 11
+        Me.tpNotifications.Text = "Benachrichtigungen"
+        Me.tpNotifications.UseVisualStyleBackColor = True
         '
         'ToolStrip1
         '
@@ -1621,8 +1621,8 @@ Partial Class FBugView
         CType(Me.dgvAttachment, System.ComponentModel.ISupportInitialize).EndInit()
         Me.tpMails.ResumeLayout(False)
         CType(Me.dgvMails, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.tpNotifictions.ResumeLayout(False)
-        Me.tpNotifictions.PerformLayout()
+        Me.tpNotifications.ResumeLayout(False)
+        Me.tpNotifications.PerformLayout()
         Me.ToolStrip1.ResumeLayout(False)
         Me.ToolStrip1.PerformLayout()
         CType(Me.dgvNotification, System.ComponentModel.ISupportInitialize).EndInit()

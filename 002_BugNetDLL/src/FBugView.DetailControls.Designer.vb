@@ -27,7 +27,7 @@ Partial Class FBugView
     Friend WithEvents DataGridViewTextBoxColumn34 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn35 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn36 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents tsmoInternenStatusSetzen As ToolStripMenuItem
+    Friend WithEvents tsmiInternenStatusSetzen As ToolStripMenuItem
     Friend WithEvents colOpenMail As DataGridViewImageColumn
     Friend WithEvents colDelete As DataGridViewImageColumn
     Friend WithEvents colDate As DataGridViewTextBoxColumn
@@ -46,7 +46,7 @@ Partial Class FBugView
     Friend WithEvents colAttCreated As DataGridViewTextBoxColumn
     Friend WithEvents colAttId As DataGridViewTextBoxColumn
     Friend WithEvents colAttFill As DataGridViewTextBoxColumn
-    Friend WithEvents tpNotifictions As TabPage
+    Friend WithEvents tpNotifications As TabPage
     Friend WithEvents dgvNotification As DataGridView
     Friend WithEvents colNotiUser As DataGridViewTextBoxColumn
     Friend WithEvents colNotiEmail As DataGridViewTextBoxColumn

@@ -291,9 +291,9 @@ Partial Public Class FBugView
                     If SelectedList.Count > 1 Then
                         'es hat schon einmal gefilterd
                         If PrevFiltered Then
-                            For Each artifLi As TORTERIO.CheckBoxComboBox.CheckBoxComboBoxItem In SelectedList
-                                If Not artifLi.ComboBoxItem.Name = AllItemsName Then
-                                    artifLi.Checked = False
+                            For Each otherLi As TORTERIO.CheckBoxComboBox.CheckBoxComboBoxItem In SelectedList
+                                If Not otherLi.ComboBoxItem.Name = AllItemsName Then
+                                    otherLi.Checked = False
                                 End If
                             Next
                             tChanged = True

@@ -378,15 +378,14 @@ Partial Public Class FBugView
                                                              Case Groups.Lists
                                                                  ' The list selection value is split on "%". At least
                                                                  ' five fields are needed: 0 is the name, 2 the list
-                                                                 ' id and 4 a Boolean flag. Fewer fields or
+                                                                 ' id and 4 the filter-list flag. Fewer fields or
                                                                  ' non-numeric text throw here.
                                                                  Dim sNames As String() = m_ListSelect.Value.Split("%")
                                                                  Dim id As Integer = sNames(2)
-                                                                 Dim Name1 As String = sNames(0)
-                                                                 Dim Shortcut As Boolean = sNames(4)
+                                                                 Dim isFilterList As Boolean = sNames(4)
                                                                  ' When the flag is set, issues are selected by
                                                                  ' filter alone, without the list id.
-                                                                 If Shortcut Then
+                                                                 If isFilterList Then
                                                                      DataGridViewServiceProvider.Fill(dgvBugNet, DbLayer.SelectIssues(CStr(tFilter)))
 
                                                                  Else
@@ -404,7 +403,7 @@ Partial Public Class FBugView
     ''' hours give 16 / 8 = 2 AT.
     ''' </summary>
     Private Sub GetSelectedEstimatedSum()
-        If dgvBugNet.Columns("colIssueEstimation").Visible = True Then
+        If colIssueEstimation.Visible = True Then
             Dim selSum As Double = 0D
             Dim allSum As Double = 0D
 
@@ -414,8 +413,8 @@ Partial Public Class FBugView
             For Each row As DataGridViewRow In dgvBugNet.Rows
                 ' The selected sum counts only positive values, but the total below adds every
                 ' value.
-                If row.Selected AndAlso row.Cells(dgvBugNet.Columns("colIssueEstimation").Index).Value > 0 Then selSum += row.Cells(dgvBugNet.Columns("colIssueEstimation").Index).Value
-                allSum += row.Cells(dgvBugNet.Columns("colIssueEstimation").Index).Value
+                If row.Selected AndAlso row.Cells(colIssueEstimation.Index).Value > 0 Then selSum += row.Cells(colIssueEstimation.Index).Value
+                allSum += row.Cells(colIssueEstimation.Index).Value
             Next
             accumulatedEstimatedTimeAll = (allSum / 8)
             accumulatedEstimatedTimeSelected = (selSum / 8)

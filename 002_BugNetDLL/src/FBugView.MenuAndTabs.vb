@@ -107,7 +107,7 @@ Partial Public Class FBugView
         AddComment()
     End Sub
 
-    Private Sub InternenStatusSetzenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles tsmoInternenStatusSetzen.Click
+    Private Sub tsmiInternenStatusSetzen_Click(sender As Object, e As EventArgs) Handles tsmiInternenStatusSetzen.Click
         Try
             Dim lst = New List(Of Integer)
             For Each row As DataGridViewRow In dgvBugNet.SelectedRows
@@ -134,8 +134,8 @@ Partial Public Class FBugView
             ' rejected.
             If dgvBugNet.SelectedRows.Count = 1 Then
                 Dim issueId As Integer = CInt(dgvBugNet.SelectedRows(0).Cells(colIssueID.Name).Value)
-                Dim frmCommend As FNewComment = New FNewComment(issueId)
-                If frmCommend.ShowDialog = DialogResult.OK Then
+                Dim frmComment As FNewComment = New FNewComment(issueId)
+                If frmComment.ShowDialog = DialogResult.OK Then
                     RefreshView()
                 End If
             Else
@@ -170,7 +170,7 @@ Partial Public Class FBugView
     Private Sub FillTabs(issueId As Integer)
         Try
             FillDescription(issueId)
-            FillCommends(issueId)
+            FillComments(issueId)
             FillAttachments(issueId)
             FillAttachedMails(issueId)
             FillNotifications(issueId)
@@ -188,7 +188,7 @@ Partial Public Class FBugView
         End Try
     End Sub
 
-    Private Sub FillCommends(issueId As Integer)
+    Private Sub FillComments(issueId As Integer)
         Try
             Dim dt As DataTable = DbLayer.SelectComments(issueId)
             For Each dr As DataRow In dt.Rows
@@ -226,7 +226,7 @@ Partial Public Class FBugView
     Private Sub FillNotifications(issueId As Integer)
         Try
             Dim dt As DataTable = DbLayer.SelectNotifications(issueId)
-            tpNotifictions.Text = "Benachrichtigungen (" & dt.Rows.Count & ")"
+            tpNotifications.Text = "Benachrichtigungen (" & dt.Rows.Count & ")"
             dgvNotification.DataSource = dt
         Catch ex As Exception
             MsgBox(ex.ToString())
@@ -299,13 +299,13 @@ Partial Public Class FBugView
                     ViewAssignee(m_ListSelect.Value)
                 Case Groups.Lists
                     ' For lists the value is a '%'-separated record: field 0 is the title, field 2
-                    ' the list ID and field 4 the public flag. A record with fewer than five
+                    ' the list ID and field 4 the filter-list flag. A record with fewer than five
                     ' fields throws here and ends up in the error message below.
                     Dim data() As String = m_ListSelect.Value.Split("%"c)
                     Dim listId As Integer = CInt(data(2))
-                    Dim listTitle As String = CStr(data(0))
-                    Dim listPublic As Boolean = CBool(data(4))
-                    ViewListIssues(listId, listTitle, listPublic, False)
+                    Dim listTitle As String = data(0)
+                    Dim isFilterList As Boolean = CBool(data(4))
+                    ViewListIssues(listId, listTitle, isFilterList, False)
 
             End Select
 

@@ -1,5 +1,3 @@
-#Region "FBugLogView"
-
 Imports System.Threading
 Imports BugNetDLL.Base
 Imports DataGridViewNumericUpDownElements.Cells
@@ -32,7 +30,7 @@ Partial Public Class FBugView
     ''' Each instance gets its own GUID unless the key constructor replaces it.
     ''' </summary>
     Private m_Key As String = Guid.NewGuid.ToString
-    Private m_IsOpendLast As Boolean = False
+    Private m_IsOpenLast As Boolean = False
     Private m_ListId As Integer = 0
     Private m_WatchChange As Boolean = True
     Private m_AllowChanges As Boolean = False
@@ -149,10 +147,10 @@ Partial Public Class FBugView
 
     Public Property IsOpenLast() As Boolean
         Get
-            Return Me.m_IsOpendLast
+            Return Me.m_IsOpenLast
         End Get
         Set(value As Boolean)
-            Me.m_IsOpendLast = value
+            Me.m_IsOpenLast = value
         End Set
     End Property
 
@@ -191,4 +189,3 @@ Partial Public Class FBugView
 #End Region
 
 End Class
-#End Region

@@ -492,9 +492,9 @@ Partial Public Class FBugView
                         ' current selection so MouseMove can reselect it and drag every row rather
                         ' than only the clicked one.
                         If (dgvBugNet.Rows(hti.RowIndex).Selected = True And Not My.Computer.Keyboard.CtrlKeyDown) Then
-                            tLastSelectedRows = dgvBugNet.SelectedRows
+                            m_LastSelectedRows = dgvBugNet.SelectedRows
                         Else
-                            tLastSelectedRows = Nothing
+                            m_LastSelectedRows = Nothing
                         End If
 
                         Dim ds As Size = SystemInformation.DragSize
@@ -526,7 +526,7 @@ Partial Public Class FBugView
                         ' A plain click leaves at most one row selected, so the remembered
                         ' multi-selection is dropped and the next drag uses the live selection.
                         If (dgvBugNet.SelectedRows.Count < 2) Then
-                            tLastSelectedRows = Nothing
+                            m_LastSelectedRows = Nothing
                         End If
                     End If
                 End If
@@ -543,13 +543,13 @@ Partial Public Class FBugView
             If ((e.Button And MouseButtons.Left) = MouseButtons.Left) Then
                 If (Not m_DragRect = Rectangle.Empty) Then
                     If (Not m_DragRect.Contains(e.X, e.Y)) Then
-                        If Not tLastSelectedRows Is Nothing Then
+                        If Not m_LastSelectedRows Is Nothing Then
                             ' Rows are reselected before DoDragDrop so the grid shows the same
                             ' rows that are carried in the drag data.
-                            For Each r As DataGridViewRow In tLastSelectedRows
+                            For Each r As DataGridViewRow In m_LastSelectedRows
                                 r.Selected = True
                             Next
-                            dgvBugNet.DoDragDrop(tLastSelectedRows, DragDropEffects.All)
+                            dgvBugNet.DoDragDrop(m_LastSelectedRows, DragDropEffects.All)
                         Else
                             dgvBugNet.DoDragDrop(dgvBugNet.SelectedRows, DragDropEffects.All)
                         End If

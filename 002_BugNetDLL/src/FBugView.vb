@@ -78,9 +78,7 @@ Partial Public Class FBugView
 
 #End Region
 
-    Private _ListId As Integer
-
-    Private tLastSelectedRows As DataGridViewSelectedRowCollection
+    Private m_LastSelectedRows As DataGridViewSelectedRowCollection
     ''' <summary>
     ''' Keys are column object references, so a column that is removed and re-added as a new
     ''' instance no longer matches its entry. Dictionary enumeration order is not guaranteed, so

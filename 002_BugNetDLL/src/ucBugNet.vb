@@ -53,7 +53,7 @@ Public Class ucBugNet
             'Die BaseNodes erstellen, damit das refresh schneller geht
             Me.BuildDefaultTree()
             'die Treenodes erstellen und ziehen
-            Me.BildExtendetTree()
+            Me.BuildExtendedTree()
 
             Dim connected = Me.CheckConnection       'Connection Check
             tRefresh.Interval = My.Settings.TimerRefresh   'Timer Settings vorbereiten
@@ -77,7 +77,7 @@ Public Class ucBugNet
             End If
 
             'checken ob nodes expanded werden müssen!
-            Me.ExpandLastExpandeNodes()
+            Me.ExpandLastExpandedNodes()
 
             'Toolstrip docken
             If ToolStripDockBottom Then
@@ -255,7 +255,7 @@ Public Class ucBugNet
                 'Bugrange aufbauen....
                 GetAssignedUser()
                 GetLists()
-                BildExtendetTree()
+                BuildExtendedTree()
                 GetViewCount()
 
                 RaiseEvent OptionsClosed(My.Settings.KalendarVisible, Not f.OnlyKalendar)
@@ -277,7 +277,7 @@ Public Class ucBugNet
             'Benutzer und Listen vorbereiten
             GetAssignedUser()
             GetLists()
-            BildExtendetTree()
+            BuildExtendedTree()
 
             GetViewCount()
         Catch ex As Exception
@@ -443,9 +443,7 @@ Public Class ucBugNet
             My.Settings.LastOpenForms = s
 
             'Treeviewnodes....
-            Dim exTrvN As String
-            exTrvN = GetExpandetNodesToSave()
-            My.Settings.LastExpandetNodes = exTrvN
+            My.Settings.LastExpandetNodes = GetExpandedNodesToSave()
         Catch ex As Exception
             MsgBox("Fehler beim Speichern der Einstellungen!" & vbNewLine & ex.ToString, MsgBoxStyle.Exclamation)
         End Try
@@ -455,7 +453,7 @@ Public Class ucBugNet
         My.Settings.Save()
     End Sub
 
-    Private Function GetExpandetNodesToSave() As String
+    Private Function GetExpandedNodesToSave() As String
         Dim res As String = ""
         Dim delimiter As String = ";"
 
@@ -466,7 +464,7 @@ Public Class ucBugNet
                 res &= node.Name & delimiter
             End If
 
-            res &= GetExpandetNodesToSave(node)
+            res &= GetExpandedNodesToSave(node)
         Next
         ' Only the final delimiter is trimmed, giving for example "nStatus;nOpen".
         res = res.TrimEnd(CChar(delimiter))
@@ -474,7 +472,7 @@ Public Class ucBugNet
         Return res
     End Function
 
-    Private Function GetExpandetNodesToSave(parentNode As TreeNode) As String
+    Private Function GetExpandedNodesToSave(parentNode As TreeNode) As String
         Dim res As String = ""
         Dim delimiter As String = ";"
 
@@ -484,14 +482,14 @@ Public Class ucBugNet
             End If
 
             If node.Nodes.Count > 0 Then
-                res &= GetExpandetNodesToSave(node)
+                res &= GetExpandedNodesToSave(node)
             End If
         Next
 
         Return res
     End Function
 
-    Private Sub ExpandLastExpandeNodes()
+    Private Sub ExpandLastExpandedNodes()
         Try
             Dim nodeNames As List(Of String) = My.Settings.LastExpandetNodes.Split(";"c).ToList
 
@@ -589,7 +587,7 @@ Public Class ucBugNet
     ''' <summary>
     ''' Aufbau der Treeview mit den Projekten
     ''' </summary>
-    Private Sub BildExtendetTree()
+    Private Sub BuildExtendedTree()
         Try
             Dim BugStatus As BugNode = DirectCast(trvBugNet.Nodes("nStatus"), BugNode)
             Dim BugPriority As BugNode = DirectCast(trvBugNet.Nodes("nPriority"), BugNode)
