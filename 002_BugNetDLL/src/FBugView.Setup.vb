@@ -1,8 +1,4 @@
 Imports System.Threading
-Imports BugNetDLL.Base
-Imports DataGridViewNumericUpDownElements.Cells
-Imports TORTERIO.DTO.Extension
-Imports TORTERIOObjectLibrary
 Imports Microsoft.VisualBasic.CompilerServices
 Imports Timer = System.Timers.Timer
 Partial Public Class FBugView

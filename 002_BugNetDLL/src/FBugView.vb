@@ -4,11 +4,9 @@ Imports System.Data.OleDb
 Imports System.Data.OleDb.OleDbConnection
 Imports System.Runtime.InteropServices
 Imports System.Windows
-Imports TORTERIOObjectLibrary
 Imports TORTERIO.DataGridFilterBox
 Imports TORTERIO.CheckBoxComboBox
 Imports System.Threading
-Imports TORTERIO.Converter
 Imports System.Data.SqlClient
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
