@@ -1,6 +1,5 @@
 Imports System.Threading
 Imports System.Runtime.InteropServices
-Imports MF
 Imports System.Reflection
 
 Namespace MediaFoundation

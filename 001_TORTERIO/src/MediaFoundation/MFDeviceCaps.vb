@@ -1,4 +1,3 @@
-Imports MF
 Namespace MediaFoundation
 Public Class MFDeviceCaps
     ''' <summary>

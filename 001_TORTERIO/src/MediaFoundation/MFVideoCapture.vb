@@ -1,4 +1,3 @@
-Imports MF
 
 Namespace MediaFoundation
 ''' <summary>

@@ -2,7 +2,6 @@ Imports System.IO
 Imports System.Reflection
 Imports System.Runtime.Serialization
 Imports System.Text
-Imports TORTERIO.Customization
 Imports TORTERIO.ReflectionTools
 Imports TORTERIO.ReflectionTools.Interfaces
 Imports TORTERIO.XMLTools
