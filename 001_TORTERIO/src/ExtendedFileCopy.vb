@@ -8,7 +8,7 @@ Imports System.ComponentModel
 Public Class ExtendedFileCopy
     Public Delegate Sub FileCopiedEventHandler(ByVal element As StrukturElement)
     Public Event FileCopied As FileCopiedEventHandler
-    Public Delegate Sub CopyFinishedEventHandler(ByVal canceld As Boolean)
+    Public Delegate Sub CopyFinishedEventHandler(ByVal canceled As Boolean)
     Public Event CopyFinished As CopyFinishedEventHandler
 
     Private m_Elements As Collections.Generic.List(Of StrukturElement)
@@ -199,11 +199,11 @@ Public Class ExtendedFileCopy
                 AddConfilctedRow(element)
             End If
 
-            For Each foundedFile As IO.FileInfo In fls
-                Dim filePath As String = foundedFile.FullName.Replace(m_OrigStartPath, m_NewStartPath)
-                Dim fileElement As New StrukturElement(foundedFile.FullName, filePath, False)
+            For Each foundFile As IO.FileInfo In fls
+                Dim filePath As String = foundFile.FullName.Replace(m_OrigStartPath, m_NewStartPath)
+                Dim fileElement As New StrukturElement(foundFile.FullName, filePath, False)
                 ' Size in megabytes, for example 5,242,880 bytes gives 5.0.
-                fileElement.FileSize = foundedFile.Length / 1024 / 1024
+                fileElement.FileSize = foundFile.Length / 1024 / 1024
                 m_FileSize += fileElement.FileSize
                 m_Elements.Add(fileElement)
 

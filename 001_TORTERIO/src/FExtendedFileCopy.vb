@@ -5,11 +5,11 @@ Public Class FExtendedFileCopy
         End Get
     End Property
 
-    Private Sub ucExtendedFileCopy_StukturCopyFinished(ByVal canceld As Boolean) Handles ucExtendedFileCopy.StukturCopyFinished
+    Private Sub ucExtendedFileCopy_StukturCopyFinished(ByVal canceled As Boolean) Handles ucExtendedFileCopy.StukturCopyFinished
         Try
             ' Setting DialogResult ends a ShowDialog call, so the caller can tell the two outcomes
             ' apart.
-            If canceld Then
+            If canceled Then
                 Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Else
                 Me.DialogResult = Windows.Forms.DialogResult.OK

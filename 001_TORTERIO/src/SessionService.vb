@@ -30,10 +30,10 @@ Public Class PropertyChangedEventArgs
         End Get
     End Property
 
-    Public Sub New(ByVal properties As Properties, ByVal key As String, ByVal oldValue_Renamed As Object, ByVal newValue As Object)
+    Public Sub New(ByVal properties As Properties, ByVal key As String, ByVal oldValue As Object, ByVal newValue As Object)
         Me.m_properties = properties
         Me.m_key = key
-        Me.m_oldValue = oldValue_Renamed
+        Me.m_oldValue = oldValue
         Me.m_newValue = newValue
     End Sub
 End Class

@@ -21,13 +21,13 @@ Public Class StrukturElement
 
     End Sub
 
-    Public Sub New(ByVal origonalPath As String, ByVal newPath As String)
-        Me.OriginalPath = origonalPath
+    Public Sub New(ByVal originalPath As String, ByVal newPath As String)
+        Me.OriginalPath = originalPath
         Me.NewPath = newPath
     End Sub
 
-    Public Sub New(ByVal origonalPath As String, ByVal newPath As String, ByVal isDirectory As Boolean)
-        Me.OriginalPath = origonalPath
+    Public Sub New(ByVal originalPath As String, ByVal newPath As String, ByVal isDirectory As Boolean)
+        Me.OriginalPath = originalPath
         Me.NewPath = newPath
         Me.IsDirectory = isDirectory
     End Sub

@@ -65,20 +65,20 @@ Public Class TORTERIOColor
         Dim colorList As New List(Of Color)
 
 
-        Dim start As Single() = RGBToHSB(startColor)
-        Dim stop1 As Single() = RGBToHSB(endColor)
+        Dim startHsb As Single() = RGBToHSB(startColor)
+        Dim endHsb As Single() = RGBToHSB(endColor)
 
         'Durchlaufrichtung für Farbverlauf
-        If (stop1(0) < start(0)) Then
+        If (endHsb(0) < startHsb(0)) Then
             ' Hues are walked downwards when the end hue is lower. Green (120) to red (0) with
             ' step 1 yields 121 colours, passing yellow at 60. A step of 0 never reaches the
             ' end hue.
             colorStep = colorStep * (-1)
         End If
 
-        For h = start(0) To stop1(0) Step colorStep
+        For h = startHsb(0) To endHsb(0) Step colorStep
             ' Saturation and brightness come from the start colour, so every colour keeps them.
-            Dim hsbColor As Color = HSBtoRGB(CInt(h), CInt(start(1)), CInt(start(2)))
+            Dim hsbColor As Color = HSBtoRGB(CInt(h), CInt(startHsb(1)), CInt(startHsb(2)))
             colorList.Add(hsbColor)
         Next
 

@@ -33,7 +33,7 @@ Public Class ucExtendedFileCopy
     ''' <summary>
     ''' Forwarded from CopyFinished with the same cancel flag.
     ''' </summary>
-    Public Event StukturCopyFinished(canceld As Boolean)
+    Public Event StukturCopyFinished(canceled As Boolean)
 
     Public Sub New()
         InitializeComponent()
@@ -211,13 +211,13 @@ Public Class ucExtendedFileCopy
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub CopyFinished(canceld As Boolean)
+    Private Sub CopyFinished(canceled As Boolean)
         Try
             PrepairForCopy(True)
             m_OrdnerCheck.CopiedSize = 0
             pbProgress.Value = 0
             lProgress.Text = "0/0"
-            RaiseEvent StukturCopyFinished(canceld)
+            RaiseEvent StukturCopyFinished(canceled)
         Catch ex As Exception
         End Try
     End Sub

@@ -12,9 +12,9 @@ Partial Public Class PopupComboBox
     Public Sub New()
         InitializeComponent()
         ' Sets the base DropDownWidth and DropDownHeight both to 1, so the native list stays at 1
-        ' pixel and the Popup shows the content. VB copies a ByRef property argument back out, so
-        ' MyBase.DropDownWidth really receives the 1.
-        MyBase.DropDownHeight = InlineAssignHelper(MyBase.DropDownWidth, 1)
+        ' pixel and the Popup shows the content.
+        MyBase.DropDownWidth = 1
+        MyBase.DropDownHeight = 1
         ' Off, so the base control does not resize the 1-pixel list to fit whole items.
         MyBase.IntegralHeight = False
     End Sub
@@ -132,10 +132,5 @@ Partial Public Class PopupComboBox
             MyBase.ItemHeight = value
         End Set
     End Property
-
-    Private Shared Function InlineAssignHelper(Of T)(ByRef target As T, value As T) As T
-        target = value
-        Return value
-    End Function
 End Class
 End Namespace

@@ -136,8 +136,7 @@ Public Class SetterMethod
             ' This unboxes value types and casts reference types, throwing InvalidCastException on
             ' a mismatch. A T for a Nullable(Of T) parameter is wrapped the same way.
             If GetType(T) IsNot params(0).ParameterType Then
-                Dim parameterExpression2 As UnaryExpression = System.Linq.Expressions.Expression.Convert(parameterParams, params(0).ParameterType)
-                parameterExpressions.Add(parameterExpression2)
+                parameterExpressions.Add(System.Linq.Expressions.Expression.Convert(parameterParams, params(0).ParameterType))
             Else
 
                 parameterExpressions.Add(parameterParams)

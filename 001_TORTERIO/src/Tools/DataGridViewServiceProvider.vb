@@ -253,7 +253,7 @@ Public Class DataGridViewServiceProvider
         'Adjust the top for the header font. 
         top += fontHeight * 1.4
 
-        Dim totalHeigth As Integer = 0
+        Dim totalHeight As Integer = 0
         Dim i As Integer = 0
 
         Dim lastPrintLine As Integer = 0
@@ -384,20 +384,20 @@ Public Class DataGridViewServiceProvider
                 dgv.Rows(SelectedRow).Selected = True
             End If
 
-            Dim sord As System.ComponentModel.ListSortDirection
+            Dim sortDirection As System.ComponentModel.ListSortDirection
 
             ' Anything other than Ascending maps to Descending. None never reaches Sort, because
             ' the name is then empty.
             If SortOrder = SortOrder.Ascending Then
-                sord = ListSortDirection.Ascending
+                sortDirection = ListSortDirection.Ascending
             Else
-                sord = ListSortDirection.Descending
+                sortDirection = ListSortDirection.Descending
             End If
 
             If SortColumnName <> String.Empty Then
                 ' The column must exist by name in the new data; any failure here ends in the
                 ' empty Catch.
-                dgv.Sort(dgv.Columns(SortColumnName), sord)
+                dgv.Sort(dgv.Columns(SortColumnName), sortDirection)
             End If
 
         Catch ex As Exception

@@ -33,14 +33,14 @@ Public Class UIFileBrowse
 
         Dim wfes As IWindowsFormsEditorService = CType(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService)
         If Not wfes Is Nothing AndAlso Not context.Instance Is Nothing Then
-            Using DumForm = New DummyForm
-                DumForm.FileDialog.Filter = Filter
+            Using hostForm = New DummyForm
+                hostForm.FileDialog.Filter = Filter
                 ' The host form is shown through the editor service, and its Load event opens the file
                 ' dialog.
-                wfes.ShowDialog(DumForm)
+                wfes.ShowDialog(hostForm)
                 ' Cancelling the dialog leaves the property value unchanged.
-                If DumForm.FileDialogResult = Windows.Forms.DialogResult.OK Then
-                    Return DumForm.FileDialog.FileName
+                If hostForm.FileDialogResult = Windows.Forms.DialogResult.OK Then
+                    Return hostForm.FileDialog.FileName
                 End If
             End Using
 

@@ -34,15 +34,15 @@ Public Class UIFolderBrowse
 
         Dim wfes As IWindowsFormsEditorService = CType(provider.GetService(GetType(IWindowsFormsEditorService)), IWindowsFormsEditorService)
         If Not wfes Is Nothing AndAlso Not context.Instance Is Nothing Then
-            Dim DumForm = New DummyForm
+            Dim hostForm = New DummyForm
             ' The host form is shown through the editor service, and its Load event opens the
             ' folder dialog.
-            wfes.ShowDialog(DumForm)
+            wfes.ShowDialog(hostForm)
             ' FileDialogResult holds the folder dialog's result. Any result but OK keeps the
             ' value.
-            If DumForm.FileDialogResult = Windows.Forms.DialogResult.OK Then
+            If hostForm.FileDialogResult = Windows.Forms.DialogResult.OK Then
 
-                Return DumForm.FolderDialog.SelectedPath
+                Return hostForm.FolderDialog.SelectedPath
 
             End If
 

@@ -13,11 +13,11 @@ Public Class FIpyIW
         Try
             ' Make every assembly already loaded in this domain visible to Python scripts;
             ' assemblies loaded after the form opens are not added.
-            Dim assems As Reflection.Assembly() = AppDomain.CurrentDomain.GetAssemblies()
-            For Each ass As Reflection.Assembly In assems
+            Dim assemblies As Reflection.Assembly() = AppDomain.CurrentDomain.GetAssemblies()
+            For Each loadedAssembly As Reflection.Assembly In assemblies
                 ' An assembly the runtime refuses is skipped; the others are still loaded.
                 Try
-                    Me.IpyConsole.Scope.Engine.Runtime.LoadAssembly(ass)
+                    Me.IpyConsole.Scope.Engine.Runtime.LoadAssembly(loadedAssembly)
                 Catch ex As Exception
                 End Try
             Next

@@ -158,11 +158,11 @@ Public Class M_Utilities
 
     Public Shared Function IsAssemblyLoaded(ByVal Name As String, IgnoreCase As Boolean) As Boolean
 
-        Dim Asses = AppDomain.CurrentDomain.GetAssemblies()
-        For Each As1 As Reflection.Assembly In Asses
-            Dim nn = As1.GetName().Name
+        Dim assemblies = AppDomain.CurrentDomain.GetAssemblies()
+        For Each loadedAssembly As Reflection.Assembly In assemblies
+            Dim assemblyName = loadedAssembly.GetName().Name
             ' Compares the simple assembly name only; version and culture are ignored.
-            If nn = Name OrElse (IgnoreCase AndAlso nn.ToLower = Name.ToLower) Then Return True
+            If assemblyName = Name OrElse (IgnoreCase AndAlso assemblyName.ToLower = Name.ToLower) Then Return True
         Next
 
         Return False
@@ -429,14 +429,14 @@ Public Class FileUtility
         ' A random name keeps concurrent checks from colliding on the same file.
         Dim tempName As String = Guid.NewGuid().ToString().Substring(0, 10) & ".tmp"
         Dim vFile As String = IO.Path.Combine(Folder, tempName)
-        Dim Succed As Boolean = False
+        Dim succeeded As Boolean = False
 
         Try
 
             Using StreamWriter As IO.StreamWriter = IO.File.CreateText(vFile)
                 StreamWriter.WriteLine("test")
             End Using
-            Succed = True
+            succeeded = True
         Catch ex As Exception
         End Try
         ' The delete runs even when creation failed; only the creation decides the result.
@@ -446,7 +446,7 @@ Public Class FileUtility
 
         Catch ex As Exception
         End Try
-        Return Succed
+        Return succeeded
     End Function
 
 End Class
