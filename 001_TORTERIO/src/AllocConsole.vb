@@ -19,7 +19,7 @@ Public Class AllocConsole
        SetLastError:=True,
        CharSet:=CharSet.Auto,
        CallingConvention:=CallingConvention.StdCall)>
-    Private Shared Function co() As Integer
+    Private Shared Function CreateConsole() As Integer
     End Function
 
     Private Const STD_OUTPUT_HANDLE As Integer = -11
@@ -30,7 +30,7 @@ Public Class AllocConsole
         ' This must run before GetStdHandle so the handle refers to the new console. Its
         ' result is ignored; if the process already has a console, the call fails and the
         ' existing one is used.
-        co()
+        CreateConsole()
 
         ' Wir bauen hier die Console um, und lenken die völlig normale Ausgabe des Programms um
         Dim stdHandle = GetStdHandle(STD_OUTPUT_HANDLE)

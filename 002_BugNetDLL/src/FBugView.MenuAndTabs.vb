@@ -25,7 +25,7 @@ Partial Public Class FBugView
                 RefreshView()
             End If
         Catch ex As Exception
-            MsgBox("Fehler beim Entfernen des Eintrages aus der Liste!" & Chr(13) & Chr(10) & ex.ToString(), MsgBoxStyle.Exclamation)
+            MsgBox("Fehler beim Entfernen des Eintrages aus der Liste!" & vbNewLine & ex.ToString(), MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -118,7 +118,7 @@ Partial Public Class FBugView
                 RefreshView()
             End If
         Catch ex As Exception
-            MsgBox("Fehler beim Setzen des internen Status!" & Chr(13) & Chr(10) & ex.ToString(), MsgBoxStyle.Exclamation)
+            MsgBox("Fehler beim Setzen des internen Status!" & vbNewLine & ex.ToString(), MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -321,7 +321,7 @@ Partial Public Class FBugView
             End If
 
         Catch ex As Exception
-            MsgBox("Fehler beim Aktualisieren der Anzeige!" & Chr(13) & Chr(10) & ex.ToString(), MsgBoxStyle.Exclamation)
+            MsgBox("Fehler beim Aktualisieren der Anzeige!" & vbNewLine & ex.ToString(), MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
